@@ -1,10 +1,10 @@
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web
-Imports MilaLia.Core.Web.Extensions
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
 Imports InovarServices
 
 Public Class ComportamentosAlunoMatricula
@@ -23,9 +23,9 @@ Public Class ComportamentosAlunoMatricula
     Private _pkAluno As Integer
     Private _pkDisciplina As Integer
     Private _edicaoAtiva As Boolean
-    Private _appItem As MilaLia.Core.Shared.AppItem
+    Private _appItem As InovarMais.Core.Shared.AppItem
 
-    Public Sub PopulateForm(appItem As MilaLia.Core.Shared.AppItem, pkTurma As Integer, pkProfessor As Integer,
+    Public Sub PopulateForm(appItem As InovarMais.Core.Shared.AppItem, pkTurma As Integer, pkProfessor As Integer,
                             pkMatricula As Integer, pkAluno As Integer, pkDisciplina As Integer,
                             edicaoAtiva As Boolean, appConfig As MyApplicationHelper, isDT As Boolean,
                             Optional onComportamentoEnviadoEmail As Action = Nothing)

@@ -120,7 +120,7 @@ Public Class WarningOnDirty
         ' space. Example: "BtnSave" with gWStyle "AlertGravar" becomes "BtnSave AlertGravar";
         ' an empty template gives " AlertGravar".
         Me.gCtrl.CustomTemplate = String.Join(" ", {Me.gCtrl.CustomTemplate, Me.gWStyle})
-        MilaLia.Core.Web.Style.Styler.ForceApply(Me.gCtrl)
+        InovarMais.Core.Web.Style.Styler.ForceApply(Me.gCtrl)
         ' The external action runs on every edit event while warnings are enabled, not only on
         ' the first change. It also runs on every restore.
         If Not Me._dirtyChangedExternalAction Is Nothing Then
@@ -141,7 +141,7 @@ Public Class WarningOnDirty
         If Me.gCtrl Is Nothing Then Exit Sub
 
         Me.gCtrl.CustomTemplate = Me.gWOriginalStyle
-        MilaLia.Core.Web.Style.Styler.ForceApply(Me.gCtrl)
+        InovarMais.Core.Web.Style.Styler.ForceApply(Me.gCtrl)
         If Not Me._dirtyChangedExternalAction Is Nothing Then
             Me._dirtyChangedExternalAction.Invoke()
         End If

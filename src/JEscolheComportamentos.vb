@@ -35,6 +35,12 @@ Public Class JEscolheComportamentos
         LoadData()
     End Sub
 
+    Private Sub LoadData()
+        ' The enrolment's records, less those the caller has already linked.
+        Dim registos = _service.GetComportamentosAluno(_appItem, _pkmatricula, Nothing, Nothing, False, Nothing)
+        FillDG((From r In registos Where Not IdsToIgnore.Contains(r.Pk_MatriculaComportamentoAluno)).ToList())
+    End Sub
+
     Private Sub FillDG(registos As List(Of DTOComportamentoAluno))
         dg.Clear()
         Dim nameProf As String

@@ -1,12 +1,12 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web
 Imports AcoesDisciplinares.MyMsg
-Imports GalmelioServices
-Imports GalmelioServices.GLOBAL_
-Imports GalmelioServices.DALDTOs
+Imports InovarServices
+Imports InovarServices.GLOBAL_
+Imports InovarServices.DALDTOs
 
 Public Class JMotivoBasico
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event GravouDados()
 

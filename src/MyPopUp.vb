@@ -1,10 +1,10 @@
 Imports System.ComponentModel
-Imports MilaLia.Core.Bus
-Imports MilaLia.Core.Web
-Imports GalmelioServices
+Imports InovarMais.Core.Bus
+Imports InovarMais.Core.Web
+Imports InovarServices
 Friend Class MyPopUp
     Inherits FormBase
-    Implements MilaLia.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss)
+    Implements InovarMais.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss)
 #Region " Managed Class Code "
 
     Private Const BORDER_SIZE As Integer = 10
@@ -96,7 +96,7 @@ Friend Class MyPopUp
         Dispose()
     End Sub
 
-    Public ReadOnly Property Identity As String Implements MilaLia.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss).Identity
+    Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss).Identity
         Get
             Return SessionId
         End Get
@@ -106,7 +106,7 @@ Friend Class MyPopUp
     ''' Every registered popup in the session reacts without checking SessionId. This relies on only
     ''' one popup existing at a time.
     ''' </summary>
-    Public Sub React(ByVal message As MsgToDismiss) Implements MilaLia.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss).React
+    Public Sub React(ByVal message As MsgToDismiss) Implements InovarMais.Core.Bus.IHandle(Of MyPopUp.MsgToDismiss).React
         ' Enquanto esta classe trabalha com numa página contínua, pode ser instanciada
         ' mais de um vez (em simultâneo). Todas elas estão à escuta da mesma mensagem.
         ' No entanto, de todas elas, apenas uma foi efectivamente solicitada (console da página contínua).
@@ -164,7 +164,7 @@ Friend Class MyPopUp
 #End Region
 
     Public Class MsgToDismiss
-        Inherits MilaLia.Core.Bus.MessageBase
+        Inherits InovarMais.Core.Bus.MessageBase
         Public Sub New(ByVal source As String)
             MyBase.New(source)
         End Sub

@@ -1,5 +1,5 @@
-Imports MilaLia.Core.Bus
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Bus
+Imports InovarMais.Core.Web
 Imports Gizmox.WebGUI.Forms
 Class MyPrintYN
     Inherits UserControlBase

@@ -1,5 +1,5 @@
 Public Class MyYesOrNoMessageBox
-    Inherits MilaLia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event BotaoNaoClicked()   'Evento para o Não
     Public Event BotaoSimClicked()   'Evento para o Sim

@@ -1,11 +1,11 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI.General
-Imports GalmelioMais.Core.Extensions.Dates
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Shared
-Imports GalmelioServices
+Imports InovarMais.Core.Web.Extensions.UI.General
+Imports InovarMais.Core.Extensions.Dates
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Shared
+Imports InovarServices
 
 
 Public Class RegistoComportamentoAluno
@@ -72,7 +72,7 @@ Public Class RegistoComportamentoAluno
     End Class
 
     Private _novoComportamento As Boolean
-    Private _cComportamento As GalmelioDal.DataStructRegular.ConfigTurmaComportamento
+    Private _cComportamento As InovarDal.DataStructRegular.ConfigTurmaComportamento
     Private _sGlobal As New GLOBAL_.UtilService
     Private _sComportamento As New GLOBAL_.ComportamentoAlunoService
     Private _comportamento As DALDTOs.DTOComportamentoAluno
@@ -399,7 +399,7 @@ Public Class RegistoComportamentoAluno
     Private Sub PreencheComboGraus()
         _graus.Add(Grau.GetEmpty())
 
-        For Each grauConfig As GalmelioDal.DataStructRegular.ConfigTurmaComportamento.GrauComportamento In _cComportamento.GetGraus().Where(Function(x) x.Ativo).OrderBy(Function(x) x.Grau)
+        For Each grauConfig As InovarDal.DataStructRegular.ConfigTurmaComportamento.GrauComportamento In _cComportamento.GetGraus().Where(Function(x) x.Ativo).OrderBy(Function(x) x.Grau)
             _graus.Add(New Grau(grauConfig.Grau, grauConfig.Grau, grauConfig.Descricao, grauConfig.Positiva))
         Next
 

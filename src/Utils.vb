@@ -1,6 +1,6 @@
 Imports UiExtensions
-Imports GalmelioServices.GLOBAL_
-Imports GalmelioMais.Core.Extensions
+Imports InovarServices.GLOBAL_
+Imports InovarMais.Core.Extensions
 
 Public Class Utils
 
@@ -413,7 +413,7 @@ Public Class Utils
     ''' <returns>O nome do mês por extenso</returns>
     ''' <remarks></remarks>
     Public Shared Function DaNomeMes(mes As Integer, Optional abreviatura As Boolean = False) As String
-        Dim srv As New GalmelioServices.GLOBAL_.UtilService
+        Dim srv As New InovarServices.GLOBAL_.UtilService
         Return srv.DaNomeMes(mes, abreviatura)
     End Function
 
@@ -459,7 +459,7 @@ Public Class Utils
         End If
 
         Dim mesNome As String
-        Dim srvUtl As New GalmelioServices.GLOBAL_.UtilService
+        Dim srvUtl As New InovarServices.GLOBAL_.UtilService
         mesNome = srvUtl.DaNomeMes(data.Month)
 
         ' The day is not zero padded, so the 5th appears as "5 de".
@@ -642,8 +642,8 @@ Public Class Utils
             dt.Rows.Add("", "", "", "")
         End If
 
-        Dim srv As New GalmelioServices.EnsinoBasico.TurmaServiceNovoLayout
-        For Each t As GalmelioServices.DALDTOs.DTOTempoLectivoTurma In srv.DaTemposLectivosTurma(pkTurma, False).Where(
+        Dim srv As New InovarServices.EnsinoBasico.TurmaServiceNovoLayout
+        For Each t As InovarServices.DALDTOs.DTOTempoLectivoTurma In srv.DaTemposLectivosTurma(pkTurma, False).Where(
                                     Function(x) x.HoraInicio <> "")
             dt.Rows.Add(t.HoraInicio, t.HoraInicio & " - " & t.HoraTermo, t.HoraInicio, t.HoraTermo)
         Next
@@ -674,8 +674,8 @@ Public Class Utils
         ' stored as text in ID.
         dt.Rows.Add(extavalue, extraDisplay, "", "")
 
-        Dim srv As New GalmelioServices.EnsinoBasico.TurmaServiceNovoLayout
-        For Each t As GalmelioServices.DALDTOs.DTOTempoLectivoTurma In srv.DaTemposLectivosTurma(pkTurma, False).Where(
+        Dim srv As New InovarServices.EnsinoBasico.TurmaServiceNovoLayout
+        For Each t As InovarServices.DALDTOs.DTOTempoLectivoTurma In srv.DaTemposLectivosTurma(pkTurma, False).Where(
                                     Function(x) x.HoraInicio <> "")
             dt.Rows.Add(t.HoraInicio, t.HoraInicio & " - " & t.HoraTermo, t.HoraInicio, t.HoraTermo)
         Next
@@ -689,7 +689,7 @@ Public Class Utils
 #Region "Validação de Dados"
 
     Public Shared Function Empty(value As Object) As Boolean
-        Dim srv As New GalmelioServices.GLOBAL_.UtilService
+        Dim srv As New InovarServices.GLOBAL_.UtilService
         Return srv.Empty(value)
     End Function
 
@@ -741,7 +741,7 @@ Public Class Utils
     ''' <returns>True se for válido, False em caso contrário</returns>
     Public Shared Function BIValido(ByVal bi As String, _
                              ByVal digito As Integer, ByVal validarDigito As Boolean) As Boolean
-        Dim srvUtl As New GalmelioServices.GLOBAL_.UtilService
+        Dim srvUtl As New InovarServices.GLOBAL_.UtilService
 
         Dim cont As String = Trim(bi)
         ' After trimming, 8 or 9 characters are required, unlike NumeroBI, which expects 7 or 8
@@ -914,7 +914,7 @@ Public Class Utils
 
     Public Shared Function EData(data As String) As Boolean
 
-        Dim srv As New GalmelioServices.GLOBAL_.UtilService
+        Dim srv As New InovarServices.GLOBAL_.UtilService
         Return srv.EData(data)
 
     End Function
@@ -922,7 +922,7 @@ Public Class Utils
 
     Public Shared Function EHora(ByRef hora As String) As Boolean
 
-        Dim srv As New GalmelioServices.GLOBAL_.UtilService
+        Dim srv As New InovarServices.GLOBAL_.UtilService
         Return srv.EHora(hora)
 
     End Function
@@ -936,9 +936,9 @@ Public Class Utils
     End Function
 
 
-    Public Shared Function VerificaNivelEnsino(pkAno As Integer) As Dictionary(Of GalmelioServices.EnsinoBasico.NivelEnsino, Boolean)
+    Public Shared Function VerificaNivelEnsino(pkAno As Integer) As Dictionary(Of InovarServices.EnsinoBasico.NivelEnsino, Boolean)
 
-        Dim srv As New GalmelioServices.EnsinoBasico.TurmaServiceNovoLayout
+        Dim srv As New InovarServices.EnsinoBasico.TurmaServiceNovoLayout
 
         Return srv.VerificaNivelPeloAno(pkAno)
 
@@ -1199,7 +1199,7 @@ Public Class Utils
 #Region "Adicionar USER@IP"
 
     Public Shared Function GetUserAndIp(user As String, ip As String) As String
-        Return GalmelioServices.EnsinoBasico.UtilService.BuildBySubSonic(user, ip, 50)
+        Return InovarServices.EnsinoBasico.UtilService.BuildBySubSonic(user, ip, 50)
     End Function
 
 #End Region
