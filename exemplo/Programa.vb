@@ -30,9 +30,6 @@ Public Module Programa
         Thread.CurrentThread.CurrentCulture = pt
         Thread.CurrentThread.CurrentUICulture = pt
 
-        Dim dados = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Config("DadosXml"))
-        If Not IO.File.Exists(dados) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dados-seed.xml"), dados)
-
         Dim app As New MyApplicationHelper(CInt(Config("User_IdUtilizador")), Config("User_TipoUtilizador"), CInt(Config("User_IdProfessor")),
                                            Config("User_Nome"), CBool(Config("User_E_CoordenadorEscola")), CInt(Config("Escola_ID")),
                                            Preenche(New AnoLetivo, "AnoLectivo."), Preenche(New ConfigExtra, "ConfigExtra."),

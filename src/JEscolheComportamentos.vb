@@ -37,8 +37,7 @@ Public Class JEscolheComportamentos
 
     Private Sub LoadData()
         ' The enrolment's records, less those the caller has already linked.
-        Dim registos = _service.GetComportamentosAluno(_appItem, _pkmatricula, Nothing, Nothing, False, Nothing)
-        FillDG((From r In registos Where Not IdsToIgnore.Contains(r.Pk_MatriculaComportamentoAluno)).ToList())
+        FillDG(_service.GetComportamentosAluno(_appItem, _pkmatricula, Nothing, Nothing, False, IdsToIgnore))
     End Sub
 
     Private Sub FillDG(registos As List(Of DTOComportamentoAluno))

@@ -3,7 +3,6 @@ Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Common.Gateways
 Imports InovarMais.Web.SharedObjects
 Imports InovarMais.Web.UserControls
-Imports InovarDal = InovarDal.DALIDENT
 Imports InovarMais.Web
 Imports InovarMais.Core.Web
 Imports InovarMais.Core.BibliotecaFuncoes
@@ -62,7 +61,7 @@ Public Class JRegistoComportamentoAluno
         _dirtyWarning.SetWarningsToEnableTo(False)
         _dirtyWarning.SetOriginalWarningControlTemplate()
 
-        Dim aluno As InovarDal.IdentAluno = New InovarServices.GLOBAL_.AlunoService().DaDadosAlunoPeloPK(pkAluno)
+        Dim aluno As InovarDal.DALIDENT.IdentAluno = New InovarServices.GLOBAL_.AlunoService().DaDadosAlunoPeloPK(pkAluno)
         ' Appends to the current title, so each PopulateForm call adds another " (NumeroProcesso -
         ' Nome)" suffix.
         Me.Text &= " (" & aluno.NumeroProcesso & " - " & aluno.Nome & ")"

@@ -786,7 +786,7 @@ Public Class Utils
             Return False
         End If
 
-        MyMsg.W(From x In l Select x.Item2, vbNewLine)
+        MyMsg.W((From x In l Select x.Item2), vbNewLine)
         Return True
 
     End Function
@@ -802,7 +802,7 @@ Public Class Utils
             Return False
         End If
 
-        MyMsg.W(From x In l Select x.Key, vbNewLine)
+        MyMsg.W((From x In l Select x.Key), vbNewLine)
         Return True
 
     End Function

@@ -1,0 +1,111 @@
+' Stand-in for Visual WebGui (Gizmox.WebGUI.Forms): Form, a control shown in a real Windows Forms window (non-blocking ShowDialog).
+Imports System.ComponentModel
+Imports System.Drawing
+Imports WF = System.Windows.Forms
+
+Namespace Gizmox.WebGUI.Forms
+
+    Public Class FormClosingEventArgs
+        Inherits CancelEventArgs
+    End Class
+
+    Public Delegate Sub FormClosingEventHandler(sender As Object, e As FormClosingEventArgs)
+
+    ''' <summary>A window's content. Show/ShowDialog put it in a Windows Forms window and return at once.</summary>
+    Public Class Form
+        Inherits Control
+
+        Private _window As WF.Form
+        Private _loaded As Boolean
+        Private _closed As Boolean
+        Public Shadows Event Load As EventHandler
+        Public Event FormClosing As FormClosingEventHandler
+        Public Event FormClosed As EventHandler
+        Public Property StartPosition As FormStartPosition = FormStartPosition.WindowsDefaultLocation
+        Public Property FormBorderStyle As FormBorderStyle = FormBorderStyle.Sizable
+        Public Property MaximizeBox As Boolean = True
+        Public Property MinimizeBox As Boolean = True
+        Public Property AutoValidate As AutoValidate
+
+        Protected Overridable Sub OnLoad(e As EventArgs)
+            RaiseEvent Load(Me, e)
+        End Sub
+
+        ''' <summary>The Windows Forms window showing this form (Nothing before Show or after Close).</summary>
+        Friend ReadOnly Property Window As WF.Form
+            Get
+                Return _window
+            End Get
+        End Property
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            If _window IsNot Nothing Then _window.Text = Text
+        End Sub
+
+        Public Sub Show()
+            If Not _loaded Then
+                _loaded = True
+                OnLoad(EventArgs.Empty)
+            End If
+            If _window Is Nothing AndAlso Not _closed Then
+                _window = New WF.Form() With {
+                    .Text = Text, .ClientSize = Size, .FormBorderStyle = FormBorderStyle,
+                    .MaximizeBox = MaximizeBox, .MinimizeBox = MinimizeBox, .BackColor = BackColor,
+                    .StartPosition = If(StartPosition = FormStartPosition.Manual, WF.FormStartPosition.Manual, WF.FormStartPosition.CenterScreen)}
+                If StartPosition = FormStartPosition.Manual Then _window.Location = Location
+                Location = Point.Empty
+                Dock = WF.DockStyle.Fill
+                _window.Controls.Add(Me)
+                AddHandler _window.FormClosing, AddressOf WindowClosing
+            End If
+            If _window IsNot Nothing AndAlso Not _window.IsDisposed Then
+                _window.Show()
+                _window.Activate()
+            End If
+        End Sub
+
+        ''' <summary>Like Show: the window opens and the call returns at once, as in Visual WebGui.</summary>
+        Public Sub ShowDialog()
+            Show()
+        End Sub
+
+        ''' <summary>Raises FormClosing (which may cancel) then FormClosed; True when the form closed.</summary>
+        Private Function RaiseClosing() As Boolean
+            If _closed Then Return True
+            Dim a As New FormClosingEventArgs()
+            RaiseEvent FormClosing(Me, a)
+            If a.Cancel Then Return False
+            _closed = True
+            RaiseEvent FormClosed(Me, EventArgs.Empty)
+            Return True
+        End Function
+
+        Private Sub WindowClosing(sender As Object, e As WF.FormClosingEventArgs)
+            If Not RaiseClosing() Then e.Cancel = True
+        End Sub
+
+        Public Sub Close()
+            If _closed Then Return
+            If Not RaiseClosing() Then Return
+            Dim w = _window
+            _window = Nothing
+            If w IsNot Nothing AndAlso Not w.IsDisposed Then
+                w.Controls.Remove(Me)
+                w.Close()
+                w.Dispose()
+            End If
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso _window IsNot Nothing AndAlso Not _window.IsDisposed Then
+                Dim w = _window
+                _window = Nothing
+                w.Controls.Remove(Me)
+                w.Dispose()
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+End Namespace
