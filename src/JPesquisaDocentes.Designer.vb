@@ -39,7 +39,7 @@ Partial Class JPesquisaDocentes
         'Panel1
         '
         Me.Panel1.Controls.Add(Me.btConfirm)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 400)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(411, 30)

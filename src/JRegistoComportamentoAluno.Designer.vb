@@ -45,7 +45,7 @@ Partial Class JRegistoComportamentoAluno
         'Panel1
         '
         Me.Panel1.Controls.Add(Me.btnSave)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 239)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(539, 35)

@@ -71,13 +71,6 @@ Namespace Gizmox.WebGUI.Forms
             End Get
         End Property
 
-        ''' <summary>The identity of this user's session: one per process here.</summary>
-        Public ReadOnly Property SessionId As String
-            Get
-                Return "S" & Process.GetCurrentProcess().Id
-            End Get
-        End Property
-
         Public ReadOnly Property IsInDesignMode As Boolean
             Get
                 Return DesignMode
@@ -191,13 +184,7 @@ Namespace Gizmox.WebGUI.Forms
             Inner.Dock = WF.DockStyle.Fill
             DirectCast(Me, WF.Control).Controls.Add(Inner)
             AddHandler Inner.Click, Sub(s, e) OnClick(e)
-            AddHandler Inner.DoubleClick, Sub(s, e) OnDoubleClick(e)
             AddHandler Inner.KeyPress, Sub(s, e) OnKeyPress(e)
-            AddHandler Inner.KeyDown, Sub(s, e) OnKeyDown(e)
-            AddHandler Inner.KeyUp, Sub(s, e) OnKeyUp(e)
-            AddHandler Inner.TextChanged, Sub(s, e) OnTextChanged(e)
-            AddHandler Inner.Enter, Sub(s, e) OnEnter(e)
-            AddHandler Inner.Leave, Sub(s, e) OnLeave(e)
         End Sub
 
         Public Overrides Property Text As String

@@ -7,6 +7,15 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class Button
         Inherits Hosted(Of WF.Button)
+        Public Sub New()
+            ' Mono draws no text on small buttons (its text area is padded away): draw it here then.
+            AddHandler Inner.Paint, Sub(s, e)
+                                        If Inner.ClientSize.Height - 8 < Inner.Font.Height AndAlso Text <> "" Then
+                                            WF.TextRenderer.DrawText(e.Graphics, Text, Inner.Font, Inner.ClientRectangle, If(Enabled, Inner.ForeColor, SystemColors.GrayText),
+                                                                     WF.TextFormatFlags.HorizontalCenter Or WF.TextFormatFlags.VerticalCenter Or WF.TextFormatFlags.NoPadding)
+                                        End If
+                                    End Sub
+        End Sub
         Public Property FlatStyle As WF.FlatStyle
             Get
                 Return Inner.FlatStyle
@@ -43,14 +52,6 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class PictureBox
         Inherits Hosted(Of WF.PictureBox)
-        Public Property Image As Image
-            Get
-                Return Inner.Image
-            End Get
-            Set(value As Image)
-                Inner.Image = value
-            End Set
-        End Property
     End Class
 
     Public Delegate Sub KeyEventHandler(sender As Object, e As KeyEventArgs)
@@ -71,6 +72,11 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Inner.KeyDown, Sub(s, e)
                                           If e.KeyCode = WF.Keys.Enter Then RaiseEvent EnterKeyDown(Me, New KeyEventArgs(e.KeyData))
                                       End Sub
+        End Sub
+        ''' <summary>Mono keeps a text box at its first height unless the height is set explicitly.</summary>
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            Inner.Height = ClientSize.Height
         End Sub
         Public Property [ReadOnly] As Boolean
             Get
@@ -139,6 +145,8 @@ Namespace Gizmox.WebGUI.Forms
         Public Event SelectedIndexChanged As EventHandler
         Public Event SelectedValueChanged As EventHandler
         Public Sub New()
+            ' Its own binding context: a DataSource binds (and SelectedValue can be set) before the combo is on a shown window.
+            Inner.BindingContext = New WF.BindingContext()
             AddHandler Inner.SelectedIndexChanged, Sub(s, e) RaiseEvent SelectedIndexChanged(Me, e)
             AddHandler Inner.SelectedValueChanged, Sub(s, e) RaiseEvent SelectedValueChanged(Me, e)
         End Sub
@@ -297,6 +305,9 @@ Namespace Gizmox.WebGUI.Forms
         Public Event ValueChanged As EventHandler
         Public Sub New()
             Inner.MaxSelectionCount = 1
+            Inner.ForeColor = SystemColors.WindowText
+            ' Mono's calendar leaves out the day grid at most font sizes (8.25 pt among them); at 8 pt it draws it.
+            Inner.Font = New Font(Inner.Font.FontFamily, 8.0F)
             AddHandler Inner.DateChanged, Sub(s, e) RaiseEvent ValueChanged(Me, EventArgs.Empty)
         End Sub
         Public Property Value As Date
@@ -347,6 +358,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Event ItemCheck As WF.ItemCheckEventHandler
         Public Sub New()
             Inner.CheckOnClick = True
+            Inner.BindingContext = New WF.BindingContext()
             AddHandler Inner.ItemCheck, Sub(s, e) RaiseEvent ItemCheck(Me, e)
         End Sub
         Public Property DataSource As Object

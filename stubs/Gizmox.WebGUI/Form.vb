@@ -81,8 +81,14 @@ Namespace Gizmox.WebGUI.Forms
             Return True
         End Function
 
+        Private _inWindowClosing As Boolean
         Private Sub WindowClosing(sender As Object, e As WF.FormClosingEventArgs)
-            If Not RaiseClosing() Then e.Cancel = True
+            _inWindowClosing = True
+            Try
+                If Not RaiseClosing() Then e.Cancel = True
+            Finally
+                _inWindowClosing = False
+            End Try
         End Sub
 
         Public Sub Close()
@@ -98,11 +104,11 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
-            If disposing AndAlso _window IsNot Nothing AndAlso Not _window.IsDisposed Then
+            If disposing AndAlso _window IsNot Nothing Then
                 Dim w = _window
                 _window = Nothing
-                w.Controls.Remove(Me)
-                w.Dispose()
+                ' While its close box is being handled the window closes (and goes) by itself.
+                If Not _inWindowClosing AndAlso Not w.IsDisposed Then w.Dispose()
             End If
             MyBase.Dispose(disposing)
         End Sub
