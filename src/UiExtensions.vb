@@ -94,6 +94,7 @@ Public Module UiExtensions
         ' Always returns to page 1, wherever the row ended up.
         DGV.CurrentPage = 1
     End Sub
+    <System.Runtime.CompilerServices.Extension()> _
     Public Function LastRow(ByVal grid As DataGridView) As DataGridViewRow
         Dim index As Int32 = grid.Rows.Count - 1
         ' Skips the new-row placeholder when users may add rows. Needs at least one real row.

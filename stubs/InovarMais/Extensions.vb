@@ -26,13 +26,6 @@ Namespace InovarMais.Core.Extensions
             Return If(d Is Nothing, value.ToString(), d.Description)
         End Function
 
-        ''' <summary>The grid's last row, not counting the empty new-row line (Nothing when it has none).</summary>
-        <Extension> Public Function LastRow(grid As Gizmox.WebGUI.Forms.DataGridView) As Gizmox.WebGUI.Forms.DataGridViewRow
-            For i = grid.Rows.Count - 1 To 0 Step -1
-                If Not grid.Rows(i).IsNewRow Then Return grid.Rows(i)
-            Next
-            Return Nothing
-        End Function
     End Module
 
     Public Module Dates

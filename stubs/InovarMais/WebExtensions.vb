@@ -36,16 +36,6 @@ Namespace InovarMais.Core.Web.Extensions.UI
     End Module
 End Namespace
 
-Namespace InovarMais.Core.Web
-    Public Module GridExtensions
-        ''' <summary>LastRow for files that import InovarMais.Core.Web but not InovarMais.Core.Extensions; generic so that the
-        ''' non-generic one in Extensions wins where both are imported.</summary>
-        <Extension> Public Function LastRow(Of T As Gizmox.WebGUI.Forms.DataGridView)(grid As T) As Gizmox.WebGUI.Forms.DataGridViewRow
-            Return Global.InovarMais.Core.Extensions.Common.LastRow(grid)
-        End Function
-    End Module
-End Namespace
-
 ' Namespaces the module imports without using any member of them.
 Namespace InovarMais.Web.UserControls : End Namespace
 Namespace InovarMais.Web.SharedObjects : End Namespace
