@@ -372,8 +372,9 @@ Public Class AccoesDisciplinaresDoRelator
         Dim reg = DirectCast(DGV.CurrentRow.Tag, DTOAcaoDisciplinar)
 
         _service.ApagaRegistoDisciplinar(reg.PK_RegistoDisciplinar, Me.GetCallerIP, _appConfig.User_Nome)
-        DGV.Rows.Remove(DGV.CurrentRow)
-        DGV.Update()
+        ' The case leaves the loaded list too, so the count, the filters and the export drop it.
+        _registos.Remove(reg)
+        Filtrar()
         ' Delete stays disabled until another cell click enables it again.
         btnDelete.Enabled = False
     End Sub

@@ -27,6 +27,24 @@ Public Class CasosAlunoTestes
     End Sub
 
     <Fact>
+    Sub DuploCliqueAbreOCasoEGravarRecarregaALista()
+        Dim p = Painel()
+        Dim dgv = Ctl(Of DataGridView)(p, "DGV")
+        Celula(dgv, "CellDoubleClick", 0, 1)
+        Dim f = Janela(Of JRegistoAcaoDisciplinarComportamento)()
+        Assert.Equal("PD-2025/014", Ctl(Of TextBox)(f, "txtNumeroProcessoDisciplinar").Text)
+        Ctl(Of ComboBox)(f, "CmbMedida").SelectedValue = 3
+        Clica(f, "btnSave")
+        Assert.Equal("Suspensão até 3 dias úteis", dgv(5, 1).Value)
+        ' No current enrolment disables New; SetConf hides what it does not allow.
+        p = Coloca(New AccoesDisciplinaresDoAluno)
+        p.SetConf(New InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso With {.PCriar = True, .PApagar = False})
+        p.PopulateForm(New InovarMais.Core.Shared.AppItem, 1, 0, 1, App(Sub(c) c.AcoesDiscAluno_ControloTotal = True))
+        Assert.False(Ctl(Of Button)(p, "btnNew").Enabled)
+        Assert.False(Ctl(Of Button)(p, "btnDel").Visible)
+    End Sub
+
+    <Fact>
     Sub SemControloTotalAvisaENaoAbreNada()
         Dim p = Painel(False)
         Clica(p, "btnNew")

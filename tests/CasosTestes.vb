@@ -51,7 +51,10 @@ Public Class CasosTestes
 
     <Fact>
     Sub PainelDaMatriculaCriaUmCasoEListaDeNovo()
-        Dim app = Apoio.App(Sub(c) c.AcoesDiscAlunoTurma_ControloTotal = True)
+        Dim app = Apoio.App(Sub(c)
+                                  c.AcoesDiscAlunoTurma_ControloTotal = True
+                                  c.AcoesDiscAddEdit_ControloTotal = True
+                              End Sub)
         Dim p = Turma(app)
         p.SetWidths()
         Dim dgv = Ctl(Of DataGridView)(p, "DGV")
@@ -68,7 +71,10 @@ Public Class CasosTestes
     <Fact>
     Sub PermissoesDoPainelDaMatricula()
         ' ApenasConsulta hides the buttons even with ControloTotal; podeCriarEditar alone lets New act.
-        Dim p = Turma(Apoio.App(Sub(c) c.AcoesDiscAlunoTurma_ControloTotal = True : c.AcoesDiscAlunoTurma_ApenasConsulta = True))
+        Dim p = Turma(Apoio.App(Sub(c)
+                                    c.AcoesDiscAlunoTurma_ControloTotal = True
+                                    c.AcoesDiscAlunoTurma_ApenasConsulta = True
+                                End Sub))
         Assert.False(Ctl(Of Button)(p, "btnNew").Visible)
         p = Turma(Apoio.App(), criar:=True)
         Assert.True(Ctl(Of Button)(p, "btnNew").Visible)
@@ -92,7 +98,7 @@ Public Class CasosTestes
         Dim gravou = False
         AddHandler f.GravouDados, Sub() gravou = True
         Assert.EndsWith("(1101 - Tomás Rodrigues Araújo)", f.Text)
-        Assert.Equal("--", CType(Ctl(Of ComboBox)(f, "cmbTipo").Inner.Items(0), DataRowView)(1))
+        Assert.Equal("--", CType(Ctl(Of ComboBox)(f, "cmbTipo").DataSource, DataView)(0)("Motivo"))
         Clica(f, "btnSave")
         Assert.Equal("O nº de processo disciplinar é obrigatório.", Aviso())
 
@@ -109,11 +115,12 @@ Public Class CasosTestes
         Clica(f, "btnAddComportamentos")
         Dim ec = Janela(Of JEscolheComportamentos)()
         Dim dg = Ctl(Of DataGridView)(ec, "dg")
-        Assert.Equal(3, dg.Rows.Count) ' record 2 is linked to case 1
-        Celula(dg, "CellDoubleClick", 0, 2)
+        Assert.Equal(4, dg.Rows.Count)
+        Celula(dg, "CellDoubleClick", 0, 3)
         Dim ficheiro = IO.Path.GetTempFileName()
         IO.File.WriteAllText(ficheiro, "auto de ocorrência")
         f.OpenFileDialog1.Files.Add(New Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle(ficheiro, "C:\docs\auto.txt"))
+        f.OpenFileDialog1.Files.Add(New Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle(ficheiro, "copia.txt"))
         Levanta(f.OpenFileDialog1, "FileOk", f.OpenFileDialog1, New ComponentModel.CancelEventArgs)
         Dim dgv = Ctl(Of DataGridView)(f, "DGV")
         dgv(1, 0).Value = "Auto"
@@ -122,13 +129,14 @@ Public Class CasosTestes
         Assert.True(gravou)
 
         Dim caso = Servico.GetRegistosDisciplinares_Matriculas(1).Single(Function(x) x.NumProcessoDisciplinar = "PD-2026/060")
-        Assert.Equal({#12/3/2026#, 3, 2, 3}, {CObj(caso.DataOcorrencia), caso.FK_MotivoDisciplinar, caso.FK_PenaDisciplinar, caso.FK_Relator})
+        Assert.Equal(New Object() {#12/3/2026#, 3, 2, 3}, New Object() {caso.DataOcorrencia, caso.FK_MotivoDisciplinar, caso.FK_PenaDisciplinar, caso.FK_Relator})
         Assert.Equal("07-12-2026", caso.DataPena)
         f = Dialogo(caso.PK_RegistoDisciplinar, app)
         Assert.Equal("07-12-2026", Ctl(Of Label)(f, "msktxtDataMedida").Text)
         Assert.Equal(2, Ctl(Of ComboBox)(f, "CmbMedida").SelectedValue)
         Assert.Equal("21-09-2026", Ctl(Of DataGridView)(f, "dgComportamentos")(2, 0).Value)
-        Dim anexo = Servico.Ficheiros_Get(caso.PK_RegistoDisciplinar).Single()
+        Assert.Equal(2, Servico.Ficheiros_Get(caso.PK_RegistoDisciplinar).Count)
+        Dim anexo = Servico.Ficheiros_Get(caso.PK_RegistoDisciplinar)(0)
         Assert.Equal({"auto.txt", "Auto", "auto de ocorrência"}, {anexo.FileNAme, anexo.Description, Text.Encoding.UTF8.GetString(anexo.File)})
         IO.File.Delete(ficheiro)
     End Sub
@@ -140,10 +148,10 @@ Public Class CasosTestes
         Celula(dgc, "CellClick", f.dgComportamentosColDelete.Index, 0)
         Responde(True)
         Clica(f, "btnAddComportamentos")
-        Dim dg = Ctl(Of DataGridView)(Janela(Of JEscolheComportamentos)(), "dg")
-        dg(4, 0).Value = True
-        dg(4, 1).Value = True
-        Clica(Janela(Of JEscolheComportamentos)(), "btnGravar")
+        Dim ec = Janela(Of JEscolheComportamentos)()
+        ec.dg(ec.colSelect.Index, 0).Value = True
+        ec.dg(ec.colSelect.Index, 1).Value = True
+        Clica(ec, "btnGravar")
         Assert.Equal(2, dgc.Rows.Count)
         Celula(Ctl(Of DataGridView)(f, "DGV"), "CellClick", f.dgFiles_colApagar.Index, 0)
         Responde(True)

@@ -495,6 +495,18 @@ Namespace Gizmox.WebGUI.Forms
 
         Public Sub AutoResizeRows()
             Inner.AutoResizeRows()
+            ' Mono sizes rows for one line of text: make room for the lines of wrapping cells.
+            For Each r As WF.DataGridViewRow In Inner.Rows
+                Dim h = r.Height
+                For Each c As WF.DataGridViewCell In r.Cells
+                    Dim st = c.InheritedStyle
+                    If st.WrapMode = WF.DataGridViewTriState.True AndAlso TypeOf c.FormattedValue Is String Then
+                        h = Math.Max(h, WF.TextRenderer.MeasureText(CStr(c.FormattedValue), st.Font, New Size(c.OwningColumn.Width - st.Padding.Horizontal, 0),
+                                                                    WF.TextFormatFlags.WordBreak).Height + st.Padding.Vertical + 6)
+                    End If
+                Next
+                r.Height = h
+            Next
         End Sub
         Public Function EndEdit() As Boolean
             Return Inner.EndEdit()
