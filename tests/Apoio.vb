@@ -72,8 +72,29 @@ Public MustInherit Class Apoio
     ''' <summary>Raises a grid event (CellClick, CellDoubleClick, CellEndEdit) as the grid would.</summary>
     Shared Sub Celula(grid As DataGridView, evento As String, coluna As Integer, linha As Integer)
         If linha >= 0 Then grid.CurrentCell = grid(coluna, linha)
-        Dim d = CType(GetType(DataGridView).GetField(evento & "Event", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(grid), [Delegate])
-        d?.DynamicInvoke(grid, New DataGridViewCellEventArgs(coluna, linha))
+        Levanta(grid, evento, grid, New DataGridViewCellEventArgs(coluna, linha))
+    End Sub
+
+    ''' <summary>Raises an event of the object through its backing field, as the control itself would.</summary>
+    Shared Sub Levanta(alvo As Object, evento As String, ParamArray args() As Object)
+        Dim t = alvo.GetType(), f As FieldInfo = Nothing
+        While f Is Nothing AndAlso t IsNot Nothing
+            f = t.GetField(evento & "Event", BindingFlags.NonPublic Or BindingFlags.Instance) : t = t.BaseType
+        End While
+        CType(f.GetValue(alvo), [Delegate])?.DynamicInvoke(args)
+    End Sub
+
+    ''' <summary>A mouse click on the control (a date label opens the date dialog on click).</summary>
+    Shared Sub ClicaEm(c As Control)
+        GetType(WF.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Clicks the date label, types the date into the date dialog that opens and confirms it.</summary>
+    Shared Sub EscolheData(f As Control, etiqueta As String, data As String)
+        ClicaEm(Ctl(Of Label)(f, etiqueta))
+        Dim j = Janela(Of JInsereData)()
+        Ctl(Of MaskedTextBox)(j, "txtData").Text = data
+        Clica(j, "btnOK")
     End Sub
 
     ''' <summary>Answers the open Yes/No box.</summary>

@@ -1,10 +1,8 @@
 ' Jobs 2 and 4: the enrolment's cases panel (AccoesDisciplinaresDoAlunoTurma) and the case dialog
 ' (JRegistoAcaoDisciplinarComportamento with JInsereData, JPesquisaDocentes, JEscolheComportamentos).
-Imports System.Reflection
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices.AcessoMenusAlunos
-Imports WF = System.Windows.Forms
 
 Public Class CasosTestes
     Inherits Apoio
@@ -32,22 +30,6 @@ Public Class CasosTestes
         c.AcoesDiscAddEdit_UsaComportamentos = True : c.AcoesDiscAddEdit_UsaRelator = True
         Return c
     End Function
-
-    Private Shared Sub Levanta(alvo As Object, evento As String, ParamArray args() As Object)
-        Dim t = alvo.GetType()
-        Dim f As FieldInfo = Nothing
-        While f Is Nothing AndAlso t IsNot Nothing
-            f = t.GetField(evento & "Event", BindingFlags.NonPublic Or BindingFlags.Instance) : t = t.BaseType
-        End While
-        CType(f.GetValue(alvo), [Delegate]).DynamicInvoke(args)
-    End Sub
-
-    Private Shared Sub EscolheData(f As JRegistoAcaoDisciplinarComportamento, label As String, data As String)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(Of Label)(f, label), {EventArgs.Empty})
-        Dim j = Janela(Of JInsereData)()
-        Ctl(Of MaskedTextBox)(j, "txtData").Text = data
-        Clica(j, "btnOK")
-    End Sub
 
     <Fact>
     Sub PainelDaMatriculaCriaUmCasoEListaDeNovo()

@@ -36,7 +36,7 @@ Public Class DialogosTestes
         Dim gravar = Ctl(Of Button)(f, "btnSave")
         Assert.Equal("BtGravar_Style", gravar.CustomTemplate)
         Dim data = Ctl(Of Label)(f, "msktxtDataOcorrencia")
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(data, {EventArgs.Empty})
+        ClicaEm(data)
         Dim j = Janela(Of JInsereData)()
         Assert.False(Ctl(Of Button)(j, "btnDel").Visible)
         Assert.Equal("05-10-2026", Ctl(Of MaskedTextBox)(j, "txtData").Text)

@@ -1,10 +1,8 @@
 ' Job 3: the relator's panel (AccoesDisciplinaresDoRelator), its date range (JSelecionarDatas) and the Excel export.
-Imports System.Reflection
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices.DALDTOs
 Imports NPOI.HSSF.UserModel
-Imports WF = System.Windows.Forms
 
 Public Class RelatorTestes
     Inherits Apoio
@@ -41,14 +39,6 @@ Public Class RelatorTestes
         Return Ctl(Of Label)(p, "lblTotalRegistos").Text
     End Function
 
-    ''' <summary>Picks a date in the date dialog that a click on the label opens.</summary>
-    Private Shared Sub DataPorEtiqueta(f As JSelecionarDatas, etiqueta As String, data As String)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl(Of Label)(f, etiqueta), {EventArgs.Empty})
-        Dim d = Janela(Of JInsereData)()
-        Ctl(Of MaskedTextBox)(d, "txtData").Text = data
-        Clica(d, "btnOK")
-    End Sub
-
     Private Shared Function Datas(p As Control) As JSelecionarDatas
         Clica(p, "btnDatas")
         Return Janela(Of JSelecionarDatas)()
@@ -77,8 +67,8 @@ Public Class RelatorTestes
         ' Both ends count: a one-day range picked through the date dialog.
         Dim f = Datas(p)
         Assert.Equal("14-09-2026", Ctl(Of Label)(f, "lblDataInicio").Text)
-        DataPorEtiqueta(f, "lblDataInicio", "20-10-2026")
-        DataPorEtiqueta(f, "lblDataFim", "20-10-2026")
+        EscolheData(f, "lblDataInicio", "20-10-2026")
+        EscolheData(f, "lblDataFim", "20-10-2026")
         Clica(f, "btnGravar")
         Assert.Equal({2}, Casos(p))
         Assert.Equal("20-10-2026", Ctl(Of Label)(p, "lblFiltroFim").Text)
