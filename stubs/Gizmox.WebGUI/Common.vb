@@ -8,44 +8,43 @@ Imports WF = System.Windows.Forms
 Namespace Gizmox.WebGUI.Forms
 
     <Flags> Public Enum AnchorStyles
-        None = 0 : Top = 1 : Bottom = 2 : Left = 4 : Right = 8
+        Top = 1 : Bottom = 2 : Left = 4 : Right = 8
     End Enum
     Public Enum DockStyle
-        None = 0 : Top = 1 : Bottom = 2 : Left = 3 : Right = 4 : Fill = 5
+        Top = 1 : Bottom = 2 : Right = 4 : Fill = 5
     End Enum
-    ''' <summary>Border of a control; Fixed and Single draw as FixedSingle.</summary>
+    ''' <summary>Border of a control; Single draws as FixedSingle.</summary>
     Public Enum BorderStyle
-        None = 0 : FixedSingle = 1 : Fixed3D = 2 : Fixed = 3 : [Single] = 4
+        None = 0 : FixedSingle = 1 : Fixed3D = 2 : [Single] = 4
     End Enum
     Public Enum ComboBoxStyle
-        Simple = 0 : DropDown = 1 : DropDownList = 2
+        DropDownList = 2
     End Enum
     Public Enum FlatStyle
-        Flat = 0 : Popup = 1 : Standard = 2 : System = 3
+        Flat = 0 : Standard = 2
     End Enum
     Public Enum FormBorderStyle
-        None = 0 : FixedSingle = 1 : Fixed3D = 2 : FixedDialog = 3 : Sizable = 4 : FixedToolWindow = 5 : SizableToolWindow = 6
+        None = 0 : Fixed3D = 2 : Sizable = 4 : FixedToolWindow = 5
     End Enum
     Public Enum FormStartPosition
-        Manual = 0 : CenterScreen = 1 : WindowsDefaultLocation = 2 : WindowsDefaultBounds = 3 : CenterParent = 4
+        Manual = 0 : CenterScreen = 1 : WindowsDefaultLocation = 2 : CenterParent = 4
     End Enum
     ''' <summary>Text box alignment; the numbers are those of ContentAlignment's top row, which TextAlign reads.</summary>
     Public Enum HorizontalAlignment
-        Left = 1 : Center = 2 : Right = 4
+        Left = 1 : Center = 2
     End Enum
     Public Enum ImageLayout
-        None = 0 : Tile = 1 : Center = 2 : Stretch = 3 : Zoom = 4
+        Center = 2
     End Enum
     Public Enum ScrollBars
-        None = 0 : Horizontal = 1 : Vertical = 2 : Both = 3
+        Vertical = 2 : Both = 3
     End Enum
     Public Enum AutoValidate
-        Inherit = -1 : Disable = 0 : EnablePreventFocusChange = 1 : EnableAllowFocusChange = 2
+        EnablePreventFocusChange = 1
     End Enum
     Public Enum Keys
         Back = 8 : Tab = 9 : Enter = 13 : Escape = 27
-        D0 = 48 : D1 : D2 : D3 : D4 : D5 : D6 : D7 : D8 : D9
-        D = 68
+        D0 = 48 : D9 = 57
     End Enum
 
     ''' <summary>Colour of a control's border; a Color converts to it.</summary>
@@ -115,15 +114,14 @@ Namespace Gizmox.WebGUI.Common.Resources
 
     ''' <summary>An image embedded in an assembly, found by the end of its resource name; converts to an Image.</summary>
     Public Class AssemblyResourceHandle
-        Private ReadOnly _assembly As Assembly
+        Private ReadOnly _assembly As Assembly, _name As String
         Public Sub New(assembly As Assembly, name As String)
             _assembly = assembly
-            Me.Name = name
+            _name = name
         End Sub
-        Public ReadOnly Property Name As String
         ''' <summary>The resource as an image (a blank 16x16 one when no resource fits).</summary>
         Friend Function ToImage() As Image
-            Dim res = _assembly.GetManifestResourceNames().FirstOrDefault(Function(n) n.EndsWith(Name, StringComparison.OrdinalIgnoreCase) OrElse n.EndsWith(Name.Replace("/", "."), StringComparison.OrdinalIgnoreCase))
+            Dim res = _assembly.GetManifestResourceNames().FirstOrDefault(Function(n) n.EndsWith(_name, StringComparison.OrdinalIgnoreCase) OrElse n.EndsWith(_name.Replace("/", "."), StringComparison.OrdinalIgnoreCase))
             If res IsNot Nothing Then
                 Try
                     Using s = _assembly.GetManifestResourceStream(res), ms As New MemoryStream()

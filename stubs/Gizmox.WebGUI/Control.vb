@@ -129,9 +129,6 @@ Namespace Gizmox.WebGUI.Forms
             Public Sub AddRange(cs As Control())
                 For Each c In cs : Add(c) : Next
             End Sub
-            Public Sub Remove(c As Control)
-                Inner.Remove(c)
-            End Sub
             Public Sub Clear()
                 For Each c In Items() : Inner.Remove(c) : Next
             End Sub
@@ -140,14 +137,6 @@ Namespace Gizmox.WebGUI.Forms
                     Return Items().Count
                 End Get
             End Property
-            Default Public ReadOnly Property Item(i As Integer) As Control
-                Get
-                    Return Items()(i)
-                End Get
-            End Property
-            Public Function Contains(c As Control) As Boolean
-                Return Inner.Contains(c)
-            End Function
             Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
                 Return Items().GetEnumerator()
             End Function

@@ -139,16 +139,12 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>Combo box over a DataTable, DataView, list or its own Items.</summary>
-    Public Class ComboBox
-        Inherits Hosted(Of WF.ComboBox)
-        Public Event SelectedIndexChanged As EventHandler
-        Public Event SelectedValueChanged As EventHandler
+    ''' <summary>Combo box and checked list box: a list over a DataTable, DataView, list or its own Items.</summary>
+    Public Class ListOf(Of T As {WF.ListControl, New})
+        Inherits Hosted(Of T)
         Public Sub New()
-            ' Its own binding context: a DataSource binds (and SelectedValue can be set) before the combo is on a shown window.
+            ' Its own binding context: a DataSource binds (and SelectedValue can be set) before the control is on a shown window.
             Inner.BindingContext = New WF.BindingContext()
-            AddHandler Inner.SelectedIndexChanged, Sub(s, e) RaiseEvent SelectedIndexChanged(Me, e)
-            AddHandler Inner.SelectedValueChanged, Sub(s, e) RaiseEvent SelectedValueChanged(Me, e)
         End Sub
         Public Property DataSource As Object
             Get
@@ -174,6 +170,16 @@ Namespace Gizmox.WebGUI.Forms
                 Inner.ValueMember = value
             End Set
         End Property
+    End Class
+
+    Public Class ComboBox
+        Inherits ListOf(Of WF.ComboBox)
+        Public Event SelectedIndexChanged As EventHandler
+        Public Event SelectedValueChanged As EventHandler
+        Public Sub New()
+            AddHandler Inner.SelectedIndexChanged, Sub(s, e) RaiseEvent SelectedIndexChanged(Me, e)
+            AddHandler Inner.SelectedValueChanged, Sub(s, e) RaiseEvent SelectedValueChanged(Me, e)
+        End Sub
         Public Property SelectedValue As Object
             Get
                 Return Inner.SelectedValue
@@ -182,13 +188,10 @@ Namespace Gizmox.WebGUI.Forms
                 Inner.SelectedValue = value
             End Set
         End Property
-        Public Property SelectedItem As Object
+        Public ReadOnly Property SelectedItem As Object
             Get
                 Return Inner.SelectedItem
             End Get
-            Set(value As Object)
-                Inner.SelectedItem = value
-            End Set
         End Property
         Public Property SelectedIndex As Integer
             Get
@@ -280,14 +283,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub New()
             AddHandler Inner.ValueChanged, Sub(s, e) RaiseEvent ValueChanged(Me, e)
         End Sub
-        Public Property Value As Date
-            Get
-                Return Inner.Value
-            End Get
-            Set(value As Date)
-                Inner.Value = value
-            End Set
-        End Property
     End Class
 
     Public Class SelectionRange
@@ -295,8 +290,8 @@ Namespace Gizmox.WebGUI.Forms
             Me.Start = start
             Me.End = [end]
         End Sub
-        Public Property Start As Date
-        Public Property [End] As Date
+        Public ReadOnly Property Start As Date
+        Public ReadOnly Property [End] As Date
     End Class
 
     ''' <summary>Month calendar; Value is the selected day, ValueChanged raised when it changes.</summary>
@@ -354,37 +349,12 @@ Namespace Gizmox.WebGUI.Forms
     End Class
 
     Public Class CheckedListBox
-        Inherits Hosted(Of WF.CheckedListBox)
+        Inherits ListOf(Of WF.CheckedListBox)
         Public Event ItemCheck As WF.ItemCheckEventHandler
         Public Sub New()
             Inner.CheckOnClick = True
-            Inner.BindingContext = New WF.BindingContext()
             AddHandler Inner.ItemCheck, Sub(s, e) RaiseEvent ItemCheck(Me, e)
         End Sub
-        Public Property DataSource As Object
-            Get
-                Return Inner.DataSource
-            End Get
-            Set(value As Object)
-                Inner.DataSource = value
-            End Set
-        End Property
-        Public Property DisplayMember As String
-            Get
-                Return Inner.DisplayMember
-            End Get
-            Set(value As String)
-                Inner.DisplayMember = value
-            End Set
-        End Property
-        Public Property ValueMember As String
-            Get
-                Return Inner.ValueMember
-            End Get
-            Set(value As String)
-                Inner.ValueMember = value
-            End Set
-        End Property
         Public ReadOnly Property CheckedItems As WF.CheckedListBox.CheckedItemCollection
             Get
                 Return Inner.CheckedItems
@@ -439,16 +409,10 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>Validation of a text box: a client script, its message and the characters allowed.</summary>
+    ''' <summary>Validation of a text box (a client script, its message and the characters allowed); the module only builds it.</summary>
     Public Class TextBoxValidation
         Public Sub New(validationScript As String, errorMessage As String, allowedChars As String)
-            Me.ValidationScript = validationScript
-            Me.ErrorMessage = errorMessage
-            Me.AllowedChars = allowedChars
         End Sub
-        Public ReadOnly Property ValidationScript As String
-        Public ReadOnly Property ErrorMessage As String
-        Public ReadOnly Property AllowedChars As String
     End Class
 
 End Namespace

@@ -25,18 +25,10 @@ Namespace Gizmox.WebGUI.Forms
         Public Property FormBorderStyle As FormBorderStyle = FormBorderStyle.Sizable
         Public Property MaximizeBox As Boolean = True
         Public Property MinimizeBox As Boolean = True
-        Public Property AutoValidate As AutoValidate
 
         Protected Overridable Sub OnLoad(e As EventArgs)
             RaiseEvent Load(Me, e)
         End Sub
-
-        ''' <summary>The Windows Forms window showing this form (Nothing before Show or after Close).</summary>
-        Friend ReadOnly Property Window As WF.Form
-            Get
-                Return _window
-            End Get
-        End Property
 
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             MyBase.OnTextChanged(e)

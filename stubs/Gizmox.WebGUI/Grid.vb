@@ -6,32 +6,32 @@ Imports WF = System.Windows.Forms
 Namespace Gizmox.WebGUI.Forms
 
     Public Enum DataGridViewAutoSizeColumnMode
-        NotSet = 0 : None = 1 : ColumnHeader = 2 : AllCellsExceptHeader = 4 : AllCells = 6 : DisplayedCellsExceptHeader = 8 : DisplayedCells = 10 : Fill = 16
+        NotSet = 0 : None = 1 : Fill = 16
     End Enum
     Public Enum DataGridViewAutoSizeColumnsMode
-        None = 1 : ColumnHeader = 2 : AllCellsExceptHeader = 4 : AllCells = 6 : DisplayedCellsExceptHeader = 8 : DisplayedCells = 10 : Fill = 16
+        AllCells = 6
     End Enum
     Public Enum DataGridViewCellBorderStyle
-        Custom = 0 : [Single] = 1 : Raised = 2 : Sunken = 3 : None = 4
+        [Single] = 1 : None = 4
     End Enum
     Public Enum DataGridViewColumnHeadersHeightSizeMode
-        EnableResizing = 0 : DisableResizing = 1 : AutoSize = 2
+        EnableResizing = 0 : AutoSize = 2
     End Enum
     Public Enum DataGridViewColumnSortMode
-        NotSortable = 0 : Automatic = 1 : Programmatic = 2
+        NotSortable = 0
     End Enum
     Public Enum DataGridViewContentAlignment
-        NotSet = 0 : TopLeft = 1 : TopCenter = 2 : TopRight = 4 : MiddleLeft = 16 : MiddleCenter = 32 : MiddleRight = 64 : BottomLeft = 256 : BottomCenter = 512 : BottomRight = 1024
+        MiddleLeft = 16 : MiddleCenter = 32
     End Enum
     Public Enum DataGridViewRowHeadersWidthSizeMode
-        EnableResizing = 0 : DisableResizing = 1 : AutoSizeToAllHeaders = 2 : AutoSizeToDisplayedHeaders = 3 : AutoSizeToFirstHeader = 4
+        DisableResizing = 1
     End Enum
     ''' <summary>FullColumnSelect selects whole rows, as in Visual WebGui.</summary>
     Public Enum DataGridViewSelectionMode
-        CellSelect = 0 : FullRowSelect = 1 : FullColumnSelect = 2 : RowHeaderSelect = 3 : ColumnHeaderSelect = 4
+        FullRowSelect = 1 : FullColumnSelect = 2
     End Enum
     Public Enum DataGridViewTriState
-        NotSet = 0 : [True] = 1 : [False] = 2
+        [True] = 1 : [False] = 2
     End Enum
 
     Public Class DataGridViewCellStyle
@@ -66,38 +66,42 @@ Namespace Gizmox.WebGUI.Forms
         ReadOnly Property Style As WF.DataGridViewCellStyle
     End Interface
 
-    Friend Module CellValues
+    ''' <summary>The Gizmox cell: a view of one Windows Forms cell.</summary>
+    Friend Class CellView
+        Implements DataGridViewCell
+        Friend ReadOnly Inner As WF.DataGridViewCell
+        Private Sub New(c As WF.DataGridViewCell)
+            Inner = c
+        End Sub
+        Friend Shared Function Wrap(c As WF.DataGridViewCell) As DataGridViewCell
+            Return If(c Is Nothing, Nothing, New CellView(c))
+        End Function
         ''' <summary>Values as the Windows Forms cells take them (resource handles become images).</summary>
-        Function ToCell(v As Object) As Object
+        Friend Shared Function ToCell(v As Object) As Object
             Dim h = TryCast(v, AssemblyResourceHandle)
             Return If(h Is Nothing, v, CObj(h.ToImage()))
         End Function
-    End Module
-
-    Public Class DataGridViewTextBoxCell
-        Inherits WF.DataGridViewTextBoxCell
-        Implements DataGridViewCell
-        Private ReadOnly Property ICol As Integer Implements DataGridViewCell.ColumnIndex
+        Public ReadOnly Property ColumnIndex As Integer Implements DataGridViewCell.ColumnIndex
             Get
-                Return ColumnIndex
+                Return Inner.ColumnIndex
             End Get
         End Property
-        Private Property IValue As Object Implements DataGridViewCell.Value
+        Public Property Value As Object Implements DataGridViewCell.Value
             Get
-                Return Value
+                Return Inner.Value
             End Get
             Set(v As Object)
-                Value = ToCell(v)
+                Inner.Value = ToCell(v)
             End Set
         End Property
-        Private ReadOnly Property IRow As DataGridViewRow Implements DataGridViewCell.OwningRow
+        Public ReadOnly Property OwningRow As DataGridViewRow Implements DataGridViewCell.OwningRow
             Get
-                Return OwningRow
+                Return DirectCast(Inner.OwningRow, DataGridViewRow)
             End Get
         End Property
-        Private ReadOnly Property IStyle As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
+        Public ReadOnly Property Style As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
             Get
-                Return Style
+                Return Inner.Style
             End Get
         End Property
     End Class
@@ -105,145 +109,36 @@ Namespace Gizmox.WebGUI.Forms
     ''' <summary>Check box cell; the grid toggles it on click (its own mouse and key toggling is off).</summary>
     Public Class DataGridViewCheckBoxCell
         Inherits WF.DataGridViewCheckBoxCell
-        Implements DataGridViewCell
         Protected Overrides Sub OnContentClick(e As WF.DataGridViewCellEventArgs)
         End Sub
         Protected Overrides Sub OnMouseUp(e As WF.DataGridViewCellMouseEventArgs)
         End Sub
         Protected Overrides Sub OnKeyUp(e As WF.KeyEventArgs, rowIndex As Integer)
         End Sub
-        Private ReadOnly Property ICol As Integer Implements DataGridViewCell.ColumnIndex
-            Get
-                Return ColumnIndex
-            End Get
-        End Property
-        Private Property IValue As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = ToCell(v)
-            End Set
-        End Property
-        Private ReadOnly Property IRow As DataGridViewRow Implements DataGridViewCell.OwningRow
-            Get
-                Return OwningRow
-            End Get
-        End Property
-        Private ReadOnly Property IStyle As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
-            Get
-                Return Style
-            End Get
-        End Property
-    End Class
-
-    Public Class DataGridViewImageCell
-        Inherits WF.DataGridViewImageCell
-        Implements DataGridViewCell
-        Private ReadOnly Property ICol As Integer Implements DataGridViewCell.ColumnIndex
-            Get
-                Return ColumnIndex
-            End Get
-        End Property
-        Private Property IValue As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = ToCell(v)
-            End Set
-        End Property
-        Private ReadOnly Property IRow As DataGridViewRow Implements DataGridViewCell.OwningRow
-            Get
-                Return OwningRow
-            End Get
-        End Property
-        Private ReadOnly Property IStyle As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
-            Get
-                Return Style
-            End Get
-        End Property
     End Class
 
     ''' <summary>Button cell; an empty cell shows its column's Text.</summary>
     Public Class DataGridViewButtonCell
         Inherits WF.DataGridViewButtonCell
-        Implements DataGridViewCell
         Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As WF.DataGridViewCellStyle, valueTypeConverter As ComponentModel.TypeConverter, formattedValueTypeConverter As ComponentModel.TypeConverter, context As WF.DataGridViewDataErrorContexts) As Object
             Dim col = TryCast(OwningColumn, DataGridViewButtonColumn)
             If (value Is Nothing OrElse value Is DBNull.Value OrElse CStr(value) = "") AndAlso col IsNot Nothing Then value = col.Text
             Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
         End Function
-        Private ReadOnly Property ICol As Integer Implements DataGridViewCell.ColumnIndex
-            Get
-                Return ColumnIndex
-            End Get
-        End Property
-        Private Property IValue As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = ToCell(v)
-            End Set
-        End Property
-        Private ReadOnly Property IRow As DataGridViewRow Implements DataGridViewCell.OwningRow
-            Get
-                Return OwningRow
-            End Get
-        End Property
-        Private ReadOnly Property IStyle As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
-            Get
-                Return Style
-            End Get
-        End Property
-    End Class
-
-    Public Class DataGridViewComboBoxCell
-        Inherits WF.DataGridViewComboBoxCell
-        Implements DataGridViewCell
-        Private ReadOnly Property ICol As Integer Implements DataGridViewCell.ColumnIndex
-            Get
-                Return ColumnIndex
-            End Get
-        End Property
-        Private Property IValue As Object Implements DataGridViewCell.Value
-            Get
-                Return Value
-            End Get
-            Set(v As Object)
-                Value = ToCell(v)
-            End Set
-        End Property
-        Private ReadOnly Property IRow As DataGridViewRow Implements DataGridViewCell.OwningRow
-            Get
-                Return OwningRow
-            End Get
-        End Property
-        Private ReadOnly Property IStyle As WF.DataGridViewCellStyle Implements DataGridViewCell.Style
-            Get
-                Return Style
-            End Get
-        End Property
     End Class
 
     ''' <summary>Column: a Windows Forms column plus the header cell type.</summary>
     Public Class DataGridViewColumn
         Inherits WF.DataGridViewColumn
-        Private _headerType As Type
-        Public Sub New()
-            Me.New(New DataGridViewTextBoxCell())
-        End Sub
         Public Sub New(template As WF.DataGridViewCell)
             MyBase.New(template)
         End Sub
         ''' <summary>The header cell's type; setting it gives the column a new header cell of that type.</summary>
         Public Property DefaultHeaderCellType As Type
             Get
-                Return If(_headerType, HeaderCell.GetType())
+                Return HeaderCell.GetType()
             End Get
             Set(value As Type)
-                _headerType = value
                 If value Is Nothing OrElse value Is HeaderCell.GetType() Then Return
                 Dim text = HeaderText
                 HeaderCell = DirectCast(Activator.CreateInstance(value), WF.DataGridViewColumnHeaderCell)
@@ -255,7 +150,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewTextBoxColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New DataGridViewTextBoxCell())
+            MyBase.New(New WF.DataGridViewTextBoxCell())
             SortMode = WF.DataGridViewColumnSortMode.Automatic
         End Sub
     End Class
@@ -271,7 +166,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewImageColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New DataGridViewImageCell())
+            MyBase.New(New WF.DataGridViewImageCell())
             DefaultCellStyle.NullValue = Nothing
         End Sub
     End Class
@@ -288,7 +183,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewComboBoxColumn
         Inherits DataGridViewColumn
         Public Sub New()
-            MyBase.New(New DataGridViewComboBoxCell())
+            MyBase.New(New WF.DataGridViewComboBoxCell())
         End Sub
         Private ReadOnly Property Combo As WF.DataGridViewComboBoxCell
             Get
@@ -344,21 +239,16 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
         Default Public ReadOnly Property Item(index As Integer) As DataGridViewCell
             Get
-                Return DirectCast(_cells(index), DataGridViewCell)
+                Return CellView.Wrap(_cells(index))
             End Get
         End Property
         Default Public ReadOnly Property Item(columnName As String) As DataGridViewCell
             Get
-                Return DirectCast(_cells(columnName), DataGridViewCell)
-            End Get
-        End Property
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _cells.Count
+                Return CellView.Wrap(_cells(columnName))
             End Get
         End Property
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _cells.GetEnumerator()
+            Return _cells.Cast(Of WF.DataGridViewCell).Select(AddressOf CellView.Wrap).GetEnumerator()
         End Function
     End Class
 
@@ -376,7 +266,7 @@ Namespace Gizmox.WebGUI.Forms
             Return _grid.Rows.Add()
         End Function
         Public Function Add(ParamArray values As Object()) As Integer
-            Return _grid.Rows.Add(values.Select(AddressOf ToCell).ToArray())
+            Return _grid.Rows.Add(values.Select(AddressOf CellView.ToCell).ToArray())
         End Function
         Public Sub Insert(index As Integer, row As DataGridViewRow)
             _grid.Rows.Insert(index, row)
@@ -418,7 +308,6 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridView
         Inherits Hosted(Of HostGrid)
         Private ReadOnly _rows As DataGridViewRowCollection
-        Private _selectionMode As DataGridViewSelectionMode = DataGridViewSelectionMode.RowHeaderSelect
         Private _currentPage As Integer = 1
         Public Event CellClick As DataGridViewCellEventHandler
         Public Event CellDoubleClick As DataGridViewCellEventHandler
@@ -461,15 +350,15 @@ Namespace Gizmox.WebGUI.Forms
         End Property
         Public Property CurrentCell As DataGridViewCell
             Get
-                Return DirectCast(Inner.CurrentCell, DataGridViewCell)
+                Return CellView.Wrap(Inner.CurrentCell)
             End Get
             Set(value As DataGridViewCell)
-                Inner.CurrentCell = DirectCast(value, WF.DataGridViewCell)
+                Inner.CurrentCell = DirectCast(value, CellView)?.Inner
             End Set
         End Property
         Default Public ReadOnly Property Item(columnIndex As Integer, rowIndex As Integer) As DataGridViewCell
             Get
-                Return DirectCast(Inner(columnIndex, rowIndex), DataGridViewCell)
+                Return CellView.Wrap(Inner(columnIndex, rowIndex))
             End Get
         End Property
         ''' <summary>Page shown when UseInternalPaging: scrolls to its first row.</summary>
@@ -485,10 +374,9 @@ Namespace Gizmox.WebGUI.Forms
         End Property
         Public Property SelectionMode As DataGridViewSelectionMode
             Get
-                Return _selectionMode
+                Return CType(Inner.SelectionMode, DataGridViewSelectionMode)
             End Get
             Set(value As DataGridViewSelectionMode)
-                _selectionMode = value
                 Inner.SelectionMode = If(value = DataGridViewSelectionMode.FullColumnSelect, WF.DataGridViewSelectionMode.FullRowSelect, CType(value, WF.DataGridViewSelectionMode))
             End Set
         End Property

@@ -6,10 +6,9 @@ Namespace InovarMais.Core.Bus
         Sub React(message As T)
     End Interface
 
+    ''' <summary>A message on the bus (no handler reads its source, so it is not kept).</summary>
     Public MustInherit Class MessageBase
-        Public ReadOnly Property Source As String
         Protected Sub New(source As String)
-            Me.Source = source
         End Sub
     End Class
 

@@ -4,8 +4,6 @@ Namespace InovarMais.Core.[Shared]
     ''' <summary>The host application a panel runs in.</summary>
     Public Enum AppItem
         Nenhum = 0
-        Alunos = 1
-        Professores = 2
     End Enum
 
     ''' <summary>How a download is offered to the browser (its MIME type).</summary>
