@@ -39,14 +39,15 @@ Public Module Programa
         Dim aluno = CInt(Config("Aluno")), matricula = CInt(Config("Matricula")), turma = CInt(Config("Turma"))
         Dim appItem As New AppItem
 
-        Dim janela As New Gizmox.WebGUI.Forms.Form With {.Text = "Ações disciplinares", .Size = New Drawing.Size(1280, 960)}
-        Dim doAluno As New AccoesDisciplinaresDoAluno With {.Location = New Drawing.Point(0, 0), .Size = New Drawing.Size(640, 300)}
+        Dim janela As New Gizmox.WebGUI.Forms.Form With {.Text = "Ações disciplinares", .Size = New Drawing.Size(1272, 960)}
+        ' The student's panel at its designed width (its columns fill it), the relator's below it.
+        Dim doAluno As New AccoesDisciplinaresDoAluno With {.Location = New Drawing.Point(0, 0), .Size = New Drawing.Size(998, 230)}
+        Dim doRelator As New AccoesDisciplinaresDoRelator With {.Location = New Drawing.Point(0, 230), .Size = New Drawing.Size(1272, 330)}
         ' SetWidths sizes the columns from the parent's width: the host gives this panel a box of its own.
-        Dim caixa As New Gizmox.WebGUI.Forms.Panel With {.Location = New Drawing.Point(640, 0), .Size = New Drawing.Size(640, 300)}
+        Dim caixa As New Gizmox.WebGUI.Forms.Panel With {.Location = New Drawing.Point(0, 560), .Size = New Drawing.Size(611, 400)}
         Dim doAlunoTurma As New AccoesDisciplinaresDoAlunoTurma With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill}
         caixa.Controls.Add(doAlunoTurma)
-        Dim doRelator As New AccoesDisciplinaresDoRelator With {.Location = New Drawing.Point(0, 300), .Size = New Drawing.Size(1280, 330)}
-        Dim comportamentos As New ComportamentosAlunoMatricula With {.Location = New Drawing.Point(0, 630), .Size = New Drawing.Size(1280, 330)}
+        Dim comportamentos As New ComportamentosAlunoMatricula With {.Location = New Drawing.Point(611, 560), .Size = New Drawing.Size(661, 400)}
         janela.Controls.AddRange({doAluno, caixa, doRelator, comportamentos})
         AddHandler janela.FormClosed, Sub() System.Windows.Forms.Application.Exit()
         janela.Show()

@@ -71,6 +71,13 @@ Namespace Gizmox.WebGUI.Forms
             End Get
         End Property
 
+        ''' <summary>Docked children keep within the Padding (Mono's layout leaves it out).</summary>
+        Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+            Get
+                Return New Rectangle(Padding.Left, Padding.Top, ClientSize.Width - Padding.Horizontal, ClientSize.Height - Padding.Vertical)
+            End Get
+        End Property
+
         Public ReadOnly Property IsInDesignMode As Boolean
             Get
                 Return DesignMode
@@ -215,7 +222,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
-            Return Inner.GetPreferredSize(proposedSize)
+            Return Inner.GetPreferredSize(proposedSize) + Padding.Size
         End Function
 
         Private Sub BeginInit() Implements ISupportInitialize.BeginInit

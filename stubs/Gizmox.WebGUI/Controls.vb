@@ -34,8 +34,25 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
+    ''' <summary>A label with no BackColor of its own has no background, as in a browser: it draws the text of the labels it covers.</summary>
     Public Class Label
         Inherits Hosted(Of WF.Label)
+        Public Sub New()
+            AddHandler Inner.Paint, AddressOf PaintCovered
+            AddHandler Inner.TextChanged, Sub(s, e) Parent?.Invalidate(True)
+        End Sub
+        Private Sub PaintCovered(sender As Object, e As WF.PaintEventArgs)
+            Dim p As WF.Control = Parent
+            If p Is Nothing OrElse BackColor <> p.BackColor Then Return
+            For i = p.Controls.GetChildIndex(Me) + 1 To p.Controls.Count - 1
+                Dim s = TryCast(p.Controls(i), Label)
+                If s Is Nothing OrElse Not s.Visible OrElse Not s.Bounds.IntersectsWith(Bounds) Then Continue For
+                Dim state = e.Graphics.Save()
+                e.Graphics.TranslateTransform(s.Left + s.Inner.Left - Left - Inner.Left, s.Top + s.Inner.Top - Top - Inner.Top)
+                InvokePaint(s.Inner, New WF.PaintEventArgs(e.Graphics, s.Inner.ClientRectangle))
+                e.Graphics.Restore(state)
+            Next
+        End Sub
         Public Property TextAlign As ContentAlignment
             Get
                 Return Inner.TextAlign

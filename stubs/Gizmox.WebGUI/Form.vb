@@ -57,10 +57,35 @@ Namespace Gizmox.WebGUI.Forms
             End If
         End Sub
 
-        ''' <summary>Like Show: the window opens and the call returns at once, as in Visual WebGui.</summary>
+        ''' <summary>Like Show: the window opens and the call returns at once, as in Visual WebGui; until it closes, the windows open before it take no input.</summary>
         Public Sub ShowDialog()
+            Dim beneath = WF.Application.OpenForms.Cast(Of WF.Form)().ToArray()
             Show()
+            If _window IsNot Nothing Then ModalFilter.Open(_window, beneath.Where(Function(w) w IsNot _window).ToArray())
         End Sub
+
+        ''' <summary>Drops the mouse and keyboard input of the windows that an open dialog covers.</summary>
+        Private NotInheritable Class ModalFilter
+            Implements WF.IMessageFilter
+            Private Shared ReadOnly Instance As New ModalFilter()
+            Private Shared ReadOnly Covered As New Dictionary(Of WF.Form, WF.Form())
+
+            Friend Shared Sub Open(dialog As WF.Form, beneath As WF.Form())
+                If Covered.Count = 0 Then WF.Application.AddMessageFilter(Instance)
+                Covered(dialog) = beneath
+                AddHandler dialog.Disposed, Sub()
+                                                Covered.Remove(dialog)
+                                                If Covered.Count = 0 Then WF.Application.RemoveMessageFilter(Instance)
+                                            End Sub
+            End Sub
+
+            Private Function PreFilterMessage(ByRef m As WF.Message) As Boolean Implements WF.IMessageFilter.PreFilterMessage
+                ' Keyboard (WM_KEYFIRST..WM_KEYLAST), client and non-client mouse messages.
+                Dim input = (m.Msg >= &H100 AndAlso m.Msg <= &H109) OrElse (m.Msg >= &H200 AndAlso m.Msg <= &H20E) OrElse (m.Msg >= &HA0 AndAlso m.Msg <= &HAD)
+                Dim top = If(input, WF.Control.FromChildHandle(m.HWnd)?.TopLevelControl, Nothing)
+                Return top IsNot Nothing AndAlso Covered.Values.Any(Function(b) b.Contains(top))
+            End Function
+        End Class
 
         ''' <summary>Raises FormClosing (which may cancel) then FormClosed; True when the form closed.</summary>
         Private Function RaiseClosing() As Boolean

@@ -38,8 +38,19 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.DataGridViewCellStyle
     End Class
 
+    ''' <summary>Header cell whose text keeps its style's alignment (Mono draws every header text at the left).</summary>
     Public Class DataGridViewColumnHeaderCell
         Inherits WF.DataGridViewColumnHeaderCell
+        Protected Overrides Sub Paint(g As Graphics, clipBounds As Rectangle, cellBounds As Rectangle, rowIndex As Integer, state As WF.DataGridViewElementStates, value As Object, formattedValue As Object,
+                                      errorText As String, cellStyle As WF.DataGridViewCellStyle, border As WF.DataGridViewAdvancedBorderStyle, parts As WF.DataGridViewPaintParts)
+            MyBase.Paint(g, clipBounds, cellBounds, rowIndex, state, value, formattedValue, errorText, cellStyle, border, parts And Not WF.DataGridViewPaintParts.ContentForeground)
+            If (parts And WF.DataGridViewPaintParts.ContentForeground) = 0 Then Return
+            Dim a = CInt(cellStyle.Alignment)
+            Dim flags = WF.TextFormatFlags.EndEllipsis Or WF.TextFormatFlags.VerticalCenter Or WF.TextFormatFlags.TextBoxControl Or
+                If((a And &H222) <> 0, WF.TextFormatFlags.HorizontalCenter, If((a And &H444) <> 0, WF.TextFormatFlags.Right, WF.TextFormatFlags.Left))
+            Dim r = Rectangle.Inflate(cellBounds, -2, 0)
+            WF.TextRenderer.DrawText(g, TryCast(formattedValue, String), cellStyle.Font, New Rectangle(r.X + cellStyle.Padding.Left, r.Y + cellStyle.Padding.Top, r.Width - cellStyle.Padding.Horizontal, r.Height - cellStyle.Padding.Vertical), cellStyle.ForeColor, flags)
+        End Sub
     End Class
 
     Public Class DataGridViewCellEventArgs
@@ -132,6 +143,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.DataGridViewColumn
         Public Sub New(template As WF.DataGridViewCell)
             MyBase.New(template)
+            HeaderCell = New DataGridViewColumnHeaderCell()
         End Sub
         ''' <summary>The header cell's type; setting it gives the column a new header cell of that type.</summary>
         Public Property DefaultHeaderCellType As Type
