@@ -196,6 +196,13 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub New()
             AddHandler Inner.SelectedIndexChanged, Sub(s, e) RaiseEvent SelectedIndexChanged(Me, e)
             AddHandler Inner.SelectedValueChanged, Sub(s, e) RaiseEvent SelectedValueChanged(Me, e)
+            ' Mono draws a disabled combo's text in a pale caption colour: draw it grey, as a disabled text box.
+            AddHandler Inner.EnabledChanged, Sub(s, e) Inner.DrawMode = If(Inner.Enabled, WF.DrawMode.Normal, WF.DrawMode.OwnerDrawFixed)
+            AddHandler Inner.DrawItem, Sub(s, e)
+                                           e.DrawBackground()
+                                           If e.Index >= 0 Then WF.TextRenderer.DrawText(e.Graphics, Inner.GetItemText(Inner.Items(e.Index)), e.Font, e.Bounds, SystemColors.GrayText,
+                                                                                         WF.TextFormatFlags.SingleLine Or WF.TextFormatFlags.NoPadding Or WF.TextFormatFlags.NoPrefix)
+                                       End Sub
         End Sub
         Public Property SelectedValue As Object
             Get

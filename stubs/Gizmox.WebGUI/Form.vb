@@ -82,8 +82,13 @@ Namespace Gizmox.WebGUI.Forms
             Private Function PreFilterMessage(ByRef m As WF.Message) As Boolean Implements WF.IMessageFilter.PreFilterMessage
                 ' Keyboard (WM_KEYFIRST..WM_KEYLAST), client and non-client mouse messages.
                 Dim input = (m.Msg >= &H100 AndAlso m.Msg <= &H109) OrElse (m.Msg >= &H200 AndAlso m.Msg <= &H20E) OrElse (m.Msg >= &HA0 AndAlso m.Msg <= &HAD)
-                Dim top = If(input, WF.Control.FromChildHandle(m.HWnd)?.TopLevelControl, Nothing)
-                Return top IsNot Nothing AndAlso Covered.Values.Any(Function(b) b.Contains(top))
+                Dim target = If(input, WF.Control.FromChildHandle(m.HWnd), Nothing)
+                ' A combo's list or a tooltip is a window of its own, no Form: never covered.
+                Dim top = TryCast(target?.TopLevelControl, WF.Form)
+                If top Is Nothing OrElse Not Covered.Values.Any(Function(b) b.Contains(top)) Then Return False
+                ' A dialog opened during a press (a grid's CellClick): the covered control lets the mouse go, unseen.
+                If target.Capture Then target.Capture = False
+                Return True
             End Function
         End Class
 
