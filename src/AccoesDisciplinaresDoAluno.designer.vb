@@ -85,7 +85,7 @@ Partial Class AccoesDisciplinaresDoAluno
         Me.DGV.RowsDefaultCellStyle = DataGridViewCellStyle4
         Me.DGV.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
         Me.DGV.ScrollBars = Gizmox.WebGUI.Forms.ScrollBars.Vertical
-        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV.Size = New System.Drawing.Size(679, 228)
         Me.DGV.TabIndex = 0
         Me.DGV.UseInternalPaging = False

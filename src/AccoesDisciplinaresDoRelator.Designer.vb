@@ -122,7 +122,7 @@ Partial Class AccoesDisciplinaresDoRelator
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.Color.DimGray
         Me.DGV.RowsDefaultCellStyle = DataGridViewCellStyle8
         Me.DGV.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
-        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV.Size = New System.Drawing.Size(998, 222)
         Me.DGV.TabIndex = 0
         Me.DGV.UseInternalPaging = False

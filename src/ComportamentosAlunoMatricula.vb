@@ -42,8 +42,9 @@ Public Class ComportamentosAlunoMatricula
 
         PreencheTabelaComportamento()
         AjustaColunasRegistoComportamentalEBotoes()
-        ' The EE checkbox is editable only while editing is active.
-        dgtchkEE.ReadOnly = Not edicaoAtiva
+        ' The EE checkbox is editable only by a class director while editing is active: the
+        ' click handler saves it for class directors only.
+        dgtchkEE.ReadOnly = Not edicaoAtiva OrElse Not isDT
         ' SetConf must be called before this for permissions to apply; with no configuration,
         ' every control keeps its designer state.
         DefineAcesso()

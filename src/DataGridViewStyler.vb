@@ -90,7 +90,7 @@ Public Class DataGridViewStyler
     End Sub
 
     Private Sub FullRowSelect(ByVal c As DataGridView)
-        c.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
+        c.SelectionMode = DataGridViewSelectionMode.FullRowSelect
     End Sub
 
     Private Sub AllowUserToInsertAndDelete(ByVal c As DataGridView)

@@ -17,6 +17,8 @@ Public Class WarningOnDirty
     Private gEnableControlWhenPainted As Boolean
 
     Public Sub SetWarningControl(ByVal ctrl As Gizmox.WebGUI.Forms.Control)
+        ' A previous warning control lets go of its click handler.
+        CleanWarningControl()
         Me.gCtrl = ctrl
         ' This snapshot is what every restore writes back. Later changes to the control's
         ' template made outside this class are lost on the next restore.
@@ -32,8 +34,8 @@ Public Class WarningOnDirty
     End Sub
 
     Public Sub SetControlsToHandlerWhenDirty(ByVal ParamArray ctrl() As Gizmox.WebGUI.Forms.Control)
-        ' Replacing the list does not detach handlers already attached. Those controls keep
-        ' painting the warning, but Disable and Dispose no longer reach them.
+        ' The controls watched so far are let go before the list is replaced.
+        Me.Disable()
         Me.gWatchedCtrls = New List(Of Gizmox.WebGUI.Forms.Control)
         AddControlsToHandlerWhenDirty(ctrl)
     End Sub
@@ -116,10 +118,10 @@ Public Class WarningOnDirty
         If Not gEnabled Then
             Exit Sub
         End If
-        ' Appends the warning class to whatever template the control has now, separated by a
-        ' space. Example: "BtnSave" with gWStyle "AlertGravar" becomes "BtnSave AlertGravar";
-        ' an empty template gives " AlertGravar".
-        Me.gCtrl.CustomTemplate = String.Join(" ", {Me.gCtrl.CustomTemplate, Me.gWStyle})
+        ' Appends the warning class to the control's original template, separated by a space,
+        ' so repeated edits do not add it again. Example: "BtnSave" with gWStyle "AlertGravar"
+        ' becomes "BtnSave AlertGravar"; an empty template gives " AlertGravar".
+        Me.gCtrl.CustomTemplate = String.Join(" ", {Me.gWOriginalStyle, Me.gWStyle})
         InovarMais.Core.Web.Style.Styler.ForceApply(Me.gCtrl)
         ' The external action runs on every edit event while warnings are enabled, not only on
         ' the first change. It also runs on every restore.

@@ -9,6 +9,8 @@ Public Class JMedidaDisciplinarBasico
     Dim dirtyWarning As New WarningOnDirty
     Dim sReg As New InovarServices.GLOBAL_.AccoesDisciplinaresService
     Dim _idEscola As Integer
+    ' Rows changed by a save that failed its checks: they still count as changed.
+    Dim _porGravar As New HashSet(Of DTOPenaDisciplinar)
 
     Public Sub PopulateForm(ByVal idEscola As Integer)
 
@@ -100,10 +102,10 @@ Public Class JMedidaDisciplinarBasico
             codigo = Trim(dataGridRow.Cells(dgtCodigo.Index).Value)
             descricao = Trim(dataGridRow.Cells(dgtDescricao.Index).Value)
 
-            ' New rows (key 0) and rows whose trimmed code or description changed are copied back
-            ' into their Tag DTO and queued for saving. Only these are validated and sent to the
-            ' service.
-            If DTOitem.PK_PenaDisciplinar = 0 OrElse _
+            ' New rows (key 0), rows changed before a failed save and rows whose trimmed code or
+            ' description changed are copied back into their Tag DTO and queued for saving. Only
+            ' these are validated and sent to the service.
+            If DTOitem.PK_PenaDisciplinar = 0 OrElse _porGravar.Contains(DTOitem) OrElse _
                 Trim(DTOitem.Codigo) <> codigo OrElse _
                 Trim(DTOitem.Descricao) <> descricao Then
 
@@ -149,6 +151,7 @@ Public Class JMedidaDisciplinarBasico
 
         If validationReturn.Any Then
 
+            _porGravar.UnionWith(oldList)
             MyMsg.W(String.Join(Environment.NewLine, validationReturn))
             Exit Sub
 

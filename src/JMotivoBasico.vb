@@ -13,6 +13,8 @@ Public Class JMotivoBasico
     Private dirtyWarning As New WarningOnDirty()
     Private sReg As New AccoesDisciplinaresService()
     Private _idEscola As Integer
+    ' Rows changed by a save that failed its checks: they still count as changed.
+    Private _porGravar As New HashSet(Of DTOMotivoDisciplinar)
 
     Public Sub PopulateForm(idEscola As Integer)
         _idEscola = idEscola
@@ -85,9 +87,10 @@ Public Class JMotivoBasico
             Dim tDTO As DTOMotivoDisciplinar = DirectCast(Dr.Tag, DTOMotivoDisciplinar)
             Dim cod As String = Trim(Dr.Cells(dgtCodigoMotivo.Index).Value)
             Dim desc As String = Trim(Dr.Cells(dgtDescricaoMotivo.Index).Value)
-            ' A row counts as changed when it has never been saved (key 0) or its trimmed code or
-            ' description differs; its DTO is then overwritten in place.
-            If tDTO.PK_MotivoDisciplinar = 0 OrElse Trim(tDTO.Codigo) <> cod OrElse Trim(tDTO.Descricao) <> desc Then
+            ' A row counts as changed when it has never been saved (key 0), was changed before a
+            ' failed save, or its trimmed code or description differs; its DTO is then overwritten
+            ' in place.
+            If tDTO.PK_MotivoDisciplinar = 0 OrElse _porGravar.Contains(tDTO) OrElse Trim(tDTO.Codigo) <> cod OrElse Trim(tDTO.Descricao) <> desc Then
                 tDTO.Codigo = cod
                 tDTO.Descricao = desc
                 lstMotivosAlt.Add(tDTO)
@@ -127,6 +130,7 @@ Public Class JMotivoBasico
         Me.Cursor = Cursors.Default
 
         If erros.Count > 0 Then
+            _porGravar.UnionWith(lstMotivosAlt)
             MyMsg.W(String.Join(Environment.NewLine, erros))
             Return
         End If

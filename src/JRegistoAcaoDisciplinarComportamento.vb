@@ -163,6 +163,8 @@ Public Class JRegistoAcaoDisciplinarComportamento
     End Function
 
     Private Sub PreencheComboMotivo()
+        ' A refill (after the reasons catalogue is saved) keeps the reason chosen.
+        Dim escolhido = cmbTipo.SelectedValue
         Dim dt As New DataTable
         dt.Columns.Add("IDMotivo", GetType(Integer))
         dt.Columns.Add("Motivo", GetType(String))
@@ -182,9 +184,12 @@ Public Class JRegistoAcaoDisciplinarComportamento
         cmbTipo.DisplayMember = "Motivo"
         cmbTipo.ValueMember = "IDMotivo"
         cmbTipo.DataSource = dt.DefaultView
+        If escolhido IsNot Nothing Then cmbTipo.SelectedValue = escolhido
     End Sub
 
     Private Sub PreencheComboPena()
+        ' A refill (after the measures catalogue is saved) keeps the measure chosen.
+        Dim escolhido = CmbMedida.SelectedValue
         Dim dt As New DataTable
         dt.Columns.Add("IDPena", GetType(Integer))
         dt.Columns.Add("Pena", GetType(String))
@@ -201,6 +206,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
         CmbMedida.DisplayMember = "Pena"
         CmbMedida.ValueMember = "IDPena"
         CmbMedida.DataSource = dt.DefaultView
+        If escolhido IsNot Nothing Then CmbMedida.SelectedValue = escolhido
     End Sub
 
     Private Sub PreencheDados()
@@ -265,11 +271,12 @@ Public Class JRegistoAcaoDisciplinarComportamento
         ' The record is saved first because its returned id is what the linked behaviour reports
         ' and the files are stored against.
         Dim idregmovimentos = _service.GravaRegistoDisciplinar(regdisciplinar)
+        _pkregistodisciplinar = idregmovimentos
         SaveComportamentos(idregmovimentos)
         'GRAVAR FICHEIROS
         Dim ficheirosComErro As List(Of String) = SaveFiles(idregmovimentos)
         ' By this point the record and its behaviour links are already stored. On a file failure
-        ' the form stays open and GravouDados is not raised.
+        ' the form stays open, on the stored record, and GravouDados is not raised.
         If ficheirosComErro.Any Then
             Dim merr As String = "Não foi possível gravar os seguintes ficheiros: " & Environment.NewLine & String.Join(Environment.NewLine, ficheirosComErro)
             MyMsg.W(merr)

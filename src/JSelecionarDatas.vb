@@ -5,7 +5,7 @@ Public Class JSelecionarDatas
 #Region "Events"
 
     ''' <summary>
-    ''' Both dates are Nothing only when the selection is cleared; saving always passes two values.
+    ''' A date is Nothing when the selection is cleared or its label holds no date.
     ''' </summary>
     Public Event EscolheuDatas(ByVal inicio As Date?, fim As Date?)
 
@@ -120,8 +120,9 @@ Public Class JSelecionarDatas
     End Sub
 
     Private Sub btnGravar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGravar.Click
-        ' Both labels must hold text that CDate can parse before saving.
-        RaiseEvent EscolheuDatas(CDate(Me.lblDataInicio.Text), CDate(Me.lblDataFim.Text))
+        ' A label with no date (the blank mask) passes Nothing, which the listener reads as no range.
+        RaiseEvent EscolheuDatas(If(IsDate(Me.lblDataInicio.Text), CDate(Me.lblDataInicio.Text), New Date?),
+                                 If(IsDate(Me.lblDataFim.Text), CDate(Me.lblDataFim.Text), New Date?))
         Me.Close()
         Me.Dispose()
     End Sub

@@ -145,7 +145,7 @@ Friend Class MyMsg
     End Sub
 
     Friend Overloads Shared Sub YN(body As String, showCloseButton As Boolean, yes As Action)
-        YN(body, SUBJECT, False, yes, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, SUBJECT, showCloseButton, yes, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
 
@@ -213,7 +213,7 @@ Friend Class MyMsg
     End Sub
 
     Friend Overloads Shared Sub YN(body As String, showCloseButton As Boolean, yes As Action(Of Object), yes_param As Object)
-        YN(body, SUBJECT, False, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, SUBJECT, showCloseButton, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
 

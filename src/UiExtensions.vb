@@ -148,11 +148,11 @@ Public Module UiExtensions
 
     Public Sub SortCompareInt(ByVal sender As System.Object, ByVal e As DataGridViewSortCompareEventArgs)
         Dim v1 As Int32
-        ' If either value is not an integer, the event stays unhandled and the grid's default
-        ' comparison applies.
-        If Not Int32.TryParse(e.CellValue1.ToString, v1) Then Exit Sub
+        ' If either value is not an integer, or the cell is empty, the event stays unhandled and
+        ' the grid's default comparison applies.
+        If Not Int32.TryParse(Convert.ToString(e.CellValue1), v1) Then Exit Sub
         Dim v2 As Int32
-        If Not Int32.TryParse(e.CellValue2.ToString, v2) Then Exit Sub
+        If Not Int32.TryParse(Convert.ToString(e.CellValue2), v2) Then Exit Sub
         If v1 = v2 Then e.SortResult = 0
         If v1 > v2 Then e.SortResult = 1
         If v1 < v2 Then e.SortResult = -1
@@ -285,7 +285,8 @@ Public Module UiExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Sub SetPage(ByRef dg As DataGridView, ByVal line As Int32)
         If Not dg.UseInternalPaging Then Exit Sub
-        Dim div As Int32 = Math.Round(line / dg.ItemsPerPage + 1, 0, MidpointRounding.AwayFromZero)
+        ' line is a row index: with 10 per page, rows 0 to 9 are on page 1.
+        Dim div As Int32 = Math.Truncate(line / dg.ItemsPerPage) + 1
         dg.CurrentPage = div
         dg.Update()
     End Sub
@@ -325,17 +326,17 @@ Public Module UiExtensions
         ' When nothing was seen before, or repeats are allowed, the stored value is replaced with
         ' "-100" before comparing.
         If id Is Nothing OrElse canRepeatEvent Then id = "-100"
-        ' Compared with "Is", which is reference identity. Tag keeps the last value seen and is
-        ' updated on every call that gets this far.
-        SkipSelectedValueChanged = combo.SelectedValue Is id
+        ' Compared by value, so a boxed number equals the same number seen before. Tag keeps the
+        ' last value seen and is updated on every call that gets this far.
+        SkipSelectedValueChanged = combo.SelectedValue.Equals(id)
         combo.Tag = combo.SelectedValue
     End Function
     <System.Runtime.CompilerServices.Extension()> _
     Public Function LastDisplayedRowIndex(ByVal dgv As DataGridView) As Int32
         Dim maxRows As Int32 = dgv.Rows.Count - 1
-        ' Returns the smaller of the last row index and ItemsPerPage * CurrentPage. For example,
-        ' 35 rows, 10 per page, page 2 gives min(34, 20) = 20.
-        Dim maxPage As Int32 = dgv.ItemsPerPage * dgv.CurrentPage
+        ' Returns the smaller of the last row index and the last index of the current page. For
+        ' example, 35 rows, 10 per page, page 2 gives min(34, 19) = 19.
+        Dim maxPage As Int32 = dgv.ItemsPerPage * dgv.CurrentPage - 1
         Return {maxRows, maxPage}.Min
     End Function
     <System.Runtime.CompilerServices.Extension()> _
@@ -380,19 +381,24 @@ Public Module UiExtensions
     End Sub
     <System.Runtime.CompilerServices.Extension()> _
     Public Sub DisableItAWhile(ByRef ctrl As Control, Optional ByVal timeout As Int32 = 5000)
-        ' Runs on its own thread: the control is hidden for timeout milliseconds (default 5000),
-        ' then shown again.
+        ' Waits on its own thread: the control is hidden for timeout milliseconds (default 5000),
+        ' then shown again. Both changes run on the calling (UI) thread's context.
         Dim th As New Threading.Thread(AddressOf DisableItAWhile_Run)
-        th.Start(New Object() {ctrl, timeout})
+        th.Start(New Object() {ctrl, timeout, Threading.SynchronizationContext.Current})
     End Sub
     Private Sub DisableItAWhile_Run(ByVal args As Object())
         Dim ctrl As Control = DirectCast(args(0), Control)
         Dim timeout As Int32 = CInt(args(1))
-        ctrl.Visible = False
-        ctrl.Update()
+        Dim ui As Threading.SynchronizationContext = DirectCast(args(2), Threading.SynchronizationContext)
+        ui.Send(Sub(s)
+                    ctrl.Visible = False
+                    ctrl.Update()
+                End Sub, Nothing)
         Threading.Thread.Sleep(timeout)
-        ctrl.Visible = True
-        ctrl.Update()
+        ui.Post(Sub(s)
+                    ctrl.Visible = True
+                    ctrl.Update()
+                End Sub, Nothing)
     End Sub
     ''' <summary>deve ser executado após o addRow/addColumn</summary>
     <System.Runtime.CompilerServices.Extension()> _
@@ -476,13 +482,16 @@ Public Module UiExtensions
         If IsNothing(dt) Then Return ifnot
 
         Dim id = row.Cells.Item(cmb.Index).Value
+        ' An empty cell matches no row.
+        If IsNothing(id) OrElse IsDBNull(id) Then Return ifnot
         Dim format = "{0} = {1}"
         ' The filter is built as ValueMember = value. Quotes are added only for String value
-        ' columns, e.g. "Id = 7" versus "Nome = 'x'". The first matching row is used.
+        ' columns, e.g. "Id = 7" versus "Nome = 'x'", and a quote in the value is doubled. The
+        ' first matching row is used.
         If dt.Columns(cmb.ValueMember).DataType Is GetType(String) Then
             format = "{0} = '{1}'"
         End If
-        Dim rows As DataRow() = dt.Select(format.FormatWith(cmb.ValueMember, id))
+        Dim rows As DataRow() = dt.Select(format.FormatWith(cmb.ValueMember, id.ToString.Replace("'", "''")))
         If rows.Length = 0 Then Return ifnot
         Return CType(rows(0)(column), T)
     End Function
@@ -534,6 +543,7 @@ Public Module UiExtensions
         For Each row As DataGridViewRow In dgv.Rows
             Dim values As New List(Of Object)
             For Each cell As DataGridViewCell In row.Cells
+                If Not hiddenColumnsToo AndAlso Not dgv.Columns(cell.ColumnIndex).Visible Then Continue For
                 values.Add(cell.Value)
             Next
             dt.Rows.Add(values.ToArray)
@@ -566,6 +576,7 @@ Public Module UiExtensions
         For Each row As DataGridViewRow In dgv.Rows
             Dim values As New List(Of Object)
             For Each cell As DataGridViewCell In row.Cells
+                If Not hiddenColumnsToo AndAlso Not dgv.Columns(cell.ColumnIndex).Visible Then Continue For
                 values.Add(cell.Value)
             Next
             dt.Rows.Add(values.ToArray)
@@ -839,9 +850,10 @@ Public Module UiExtensions
         Try
             Dim temp As String = My.Computer.FileSystem.GetTempFileName
             ' The bytes are whatever File.WriteAllText writes for the string (UTF-8 by default).
-            ' Failure returns an empty array.
+            ' The temporary file is deleted after reading. Failure returns an empty array.
             File.WriteAllText(temp, value)
-            Return File.ReadAllBytes(temp)
+            ToByteArray = File.ReadAllBytes(temp)
+            File.Delete(temp)
         Catch
             Return New Byte(-1) {}
         End Try
@@ -891,10 +903,11 @@ Public Module UiExtensions
 
     <System.Runtime.CompilerServices.Extension()> _
     Public Function TryFirstCell(Of T)(ByVal dr As IEnumerable(Of DataRow), ByVal column As String, ByVal ifCant As T) As T
-        ' An empty sequence gives ifCant. Otherwise only the first row is read.
+        ' An empty sequence, or a null value in the first row, gives ifCant. Otherwise only the
+        ' first row is read.
         If dr.Count = 0 Then Return ifCant
         Dim r As DataRow = dr.First
-        If r(column) Is Nothing Then Return ifCant
+        If r(column) Is Nothing OrElse r(column) Is DBNull.Value Then Return ifCant
         Return CType(r(column), T)
     End Function
 
@@ -921,7 +934,7 @@ Public Module UiExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Function CurrentTag(Of T)(ByVal dg As DataGridView, Optional ByVal rowIndex As Int32 = -1) As T
         If dg.Rows.Count = 0 Then Return Nothing
-        If Not rowIndex.IsBetween(-1, dg.Rows.Count) Then Return Nothing
+        If Not rowIndex.IsBetween(-1, dg.Rows.Count - 1) Then Return Nothing
         Dim row As DataGridViewRow = dg.CurrentRow
         If rowIndex >= 0 Then
             row = dg.Rows(rowIndex)
@@ -993,15 +1006,21 @@ Public Module UiExtensions
     Public Sub ShowToast(ByRef ctrl As Control, ByVal message As String)
         ctrl.Text = message
         ctrl.Visible = True
-        ' The text is cleared and the control hidden 3 seconds later, on another thread.
+        ' 3 seconds later, waited on another thread, the text is cleared and the control hidden
+        ' on the calling (UI) thread's context, unless a later toast shows by then.
         Dim th As New System.Threading.Thread(AddressOf HideToast)
-        th.Start(ctrl)
+        th.Start(New Object() {ctrl, message, System.Threading.SynchronizationContext.Current})
     End Sub
 
-    Private Sub HideToast(ByVal ctrl As Control)
+    Private Sub HideToast(ByVal args As Object())
         System.Threading.Thread.Sleep(3000)
-        ctrl.Text = ""
-        ctrl.Visible = False
+        Dim ctrl As Control = DirectCast(args(0), Control)
+        DirectCast(args(2), System.Threading.SynchronizationContext).Post(
+            Sub(s)
+                If ctrl.Text <> CStr(args(1)) Then Return
+                ctrl.Text = ""
+                ctrl.Visible = False
+            End Sub, Nothing)
     End Sub
 
     <System.Runtime.CompilerServices.Extension()> _
@@ -1054,20 +1073,20 @@ Public Module UiExtensions
         Dim length As Int32 = text.Length
         If length <= charsCountLimitForEachItem Then Return {text}.ToList
         Dim separaEm As Char() = {"!", "?", "."}
-        Dim lengthIterations As Double = Math.Ceiling(length / charsCountLimitForEachItem)
         Dim start As Int32 = 0
         Dim result As New List(Of String)
-        For i As Int32 = 0 To length - 1 Step charsCountLimitForEachItem
+        ' Each piece ends at its last sentence mark, unless it has none or is the last piece.
+        Do While start < length
             Dim str As String = text.TryMid(start + 1, charsCountLimitForEachItem)
             Dim lastIndex As Int32 = str.LastIndexOfAny(separaEm) + 1
-            If lastIndex < i + charsCountLimitForEachItem AndAlso result.Count + 1 < lengthIterations Then
+            If lastIndex > 0 AndAlso start + charsCountLimitForEachItem < length Then
                 result.Add(text.TryMid(start + 1, lastIndex))
-                start = lastIndex
+                start += lastIndex
             Else
                 result.Add(str)
-                start = i + charsCountLimitForEachItem
+                start += charsCountLimitForEachItem
             End If
-        Next
+        Loop
         Return result
     End Function
 

@@ -37,7 +37,6 @@ Public Class Utils
         Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(image)
 
             g.FillRectangle(System.Drawing.Brushes.White, 0, 0, 20, 20)
-            image = New System.Drawing.Bitmap(20, 20, g)
         End Using
         Return image
     End Function
@@ -49,8 +48,10 @@ Public Class Utils
     ''' <remarks></remarks>
     Public Shared Function GetWhiteBMPInByteArray() As Byte()
         Dim imageConverter As New System.Drawing.ImageConverter
-        Dim ByteArray As Byte() = imageConverter.ConvertTo(GetWhiteBMP(), GetType(Byte()))
-        Return ByteArray
+        Using image As System.Drawing.Image = GetWhiteBMP()
+            Dim ByteArray As Byte() = imageConverter.ConvertTo(image, GetType(Byte()))
+            Return ByteArray
+        End Using
     End Function
 
     Friend Shared Function ValidaDatasCaixas(ByVal NomeData As String, ByVal Valor As String, ByVal MostraMensagem As Boolean) As Boolean
@@ -112,7 +113,7 @@ Public Class Utils
 
                 Exit Function
             End If
-            If Not (IsDate(CDateMinha(strDia & "-" & strMes & "-" & strAno))) Then
+            If Not (IsDate(strDia & "-" & strMes & "-" & strAno)) Then
 
                 If MostraMensagem Then
 
@@ -187,7 +188,7 @@ Public Class Utils
 
                 Exit Function
             End If
-            If Not (IsDate(CDateMinha(strDia & "-" & strMes & "-" & strAno))) Then
+            If Not (IsDate(strDia & "-" & strMes & "-" & strAno)) Then
 
                 If MostraMensagem Then
 
@@ -223,7 +224,7 @@ Public Class Utils
                 If Caixa.Visible Then Caixa.Focus()
                 Exit Function
             Else
-                ' Hours run from 00 to 24, so 24:00 and 24:59 both pass.
+                ' Hours run from 00 to 24; 24 only with 00 minutes (checked below).
                 If Len(strHoras) < 2 Or CInt(strHoras) > 24 Then
                     If MostraMensagem Then MyMsg.W("A Hora inserida para '" & NomeHora & "' é inválida !" & vbNewLine & "Formato da hora : hh:mm .", "Validação de Campos")
                     If Caixa.Visible Then Caixa.Focus()
@@ -237,8 +238,8 @@ Public Class Utils
                 If Caixa.Visible Then Caixa.Focus()
                 Exit Function
             Else
-                ' Minutes must be two characters from 00 to 59.
-                If Len(strMin) < 2 Or CInt(strMin) > 59 Then
+                ' Minutes must be two characters from 00 to 59, and 00 at hour 24.
+                If Len(strMin) < 2 Or CInt(strMin) > 59 Or (CInt(strHoras) = 24 And CInt(strMin) > 0) Then
                     If MostraMensagem Then MyMsg.W("A Hora inserida para '" & NomeHora & "' é inválida !" & vbNewLine & "Formato da hora : hh:mm .", "Validação de Campos")
                     If Caixa.Visible Then Caixa.Focus()
                     Exit Function
@@ -520,8 +521,8 @@ Public Class Utils
     ''' </summary>
     Public Shared Function PositiveIntegerComVazios1A5() As Gizmox.WebGUI.Forms.TextBoxValidation
         Dim errorMessage = "Este campo espera um número inteiro entre 1 e 5."
-        ' The pattern matches an empty value or any run of the digits 1 to 5, for example 15.
-        Return GenericValidator("[1-5]*", errorMessage, "1-5")
+        ' The pattern matches an empty value or one digit from 1 to 5.
+        Return GenericValidator("[1-5]?", errorMessage, "1-5")
 
     End Function
     Public Shared Function PositiveIntegerComVazios1A20() As Gizmox.WebGUI.Forms.TextBoxValidation
@@ -995,12 +996,14 @@ Public Class Utils
 
     Friend Shared Function BuildClockFileName([extension] As String) As String
 
-        Dim yyyy As Integer = Now.Year
-        Dim mM As String = Now.Month.ToString().PadLeft(2, "0"c)
-        Dim dd As String = Now.Day.ToString().PadLeft(2, "0"c)
-        Dim hh As String = Now.Hour.ToString().PadLeft(2, "0"c)
-        Dim mI As String = Now.Minute.ToString().PadLeft(2, "0"c)
-        Dim ss As String = Now.Second.ToString().PadLeft(2, "0"c)
+        ' Every part comes from the same instant.
+        Dim agora As DateTime = Now
+        Dim yyyy As Integer = agora.Year
+        Dim mM As String = agora.Month.ToString().PadLeft(2, "0"c)
+        Dim dd As String = agora.Day.ToString().PadLeft(2, "0"c)
+        Dim hh As String = agora.Hour.ToString().PadLeft(2, "0"c)
+        Dim mI As String = agora.Minute.ToString().PadLeft(2, "0"c)
+        Dim ss As String = agora.Second.ToString().PadLeft(2, "0"c)
 
         ' At 5 March 2021, 14:07:09, with "pdf" this gives "20210305140709.pdf". Calls within the
         ' same second give the same name.

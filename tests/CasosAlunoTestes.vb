@@ -19,6 +19,7 @@ Public Class CasosAlunoTestes
         Assert.Equal("05-10-2026", dgv(2, 0).Value)
         Dim pk = CType(dgv.Rows(0).Tag, InovarServices.DALDTOs.DTOAcaoDisciplinar).PK_RegistoDisciplinar
         Celula(dgv, "CellClick", 1, 0)
+        Assert.True(dgv.Rows(0).Selected)   ' the whole case, not a column
         Clica(p, "btnDel")
         Responde(True)
         Assert.Equal(1, dgv.Rows.Count)

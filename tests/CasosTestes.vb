@@ -42,6 +42,8 @@ Public Class CasosTestes
         Dim dgv = Ctl(Of DataGridView)(p, "DGV")
         Assert.Equal(1, dgv.Rows.Count)
         Assert.Equal(CInt(15.5 * p.Parent.Width / 100), dgv.Columns(0).Width)
+        Celula(dgv, "CellClick", 1, 0)
+        Assert.True(dgv.Rows(0).Selected)   ' the whole case, not a column
         Clica(p, "btnNew")
         Dim f = Janela(Of JRegistoAcaoDisciplinarComportamento)()
         Ctl(Of TextBox)(f, "txtNumeroProcessoDisciplinar").Text = "PD-2026/050"

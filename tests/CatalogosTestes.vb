@@ -32,10 +32,12 @@ Public Class CatalogosTestes
         Dim caso As JRegistoAcaoDisciplinarComportamento = Nothing
         Dim f = Abre(Of JMotivoBasico)("BtNovoMotivo", caso)
         Assert.Equal(4, Itens(caso, "cmbTipo"))
+        Ctl(Of ComboBox)(caso, "cmbTipo").SelectedValue = 2
         Linha(f, "DGMotivo", " M04 ", "Uso do telemóvel")
         Clica(f, "BtGravar")
         Assert.Null(Janela(Of JMotivoBasico)())
         Assert.Equal(5, Itens(caso, "cmbTipo"))
+        Assert.Equal(2, Ctl(Of ComboBox)(caso, "cmbTipo").SelectedValue)   ' the reason chosen stays
         Assert.Contains(Servico.GetMotivosDisciplinares(1), Function(m) m.Codigo = "M04" AndAlso m.Descricao = "Uso do telemóvel")
     End Sub
 
@@ -55,6 +57,13 @@ Public Class CatalogosTestes
         Clica(f, "BtGravar")
         Assert.Equal("Existem registos com descrições iguais.", Aviso())
         Assert.Equal(3, Servico.GetMotivosDisciplinares(1).Count)
+        ' A row refused once is checked again on the next save.
+        g(1, 3).Value = "Outro" : g(0, 0).Value = "M02"
+        Clica(f, "BtGravar")
+        Assert.Equal("Existem registos com códigos iguais.", Aviso())
+        Clica(f, "BtGravar")
+        Assert.Equal("Existem registos com códigos iguais.", Aviso())
+        Assert.Equal({"M01", "M02", "M03"}, Servico.GetMotivosDisciplinares(1).Select(Function(m) m.Codigo))
     End Sub
 
     <Fact>
@@ -77,6 +86,7 @@ Public Class CatalogosTestes
     Sub MedidaUsadaNaoSeApagaENovaApareceNoCaso()
         Dim caso As JRegistoAcaoDisciplinarComportamento = Nothing
         Dim f = Abre(Of JMedidaDisciplinarBasico)("BtNovaMedida", caso)
+        Ctl(Of ComboBox)(caso, "CmbMedida").SelectedValue = 2
         Dim g = Ctl(Of DataGridView)(f, "DGMedidaDisciplinar")
         Celula(g, "CellClick", 0, 0)
         Clica(f, "btnDel")
@@ -85,11 +95,14 @@ Public Class CatalogosTestes
         Clica(f, "btnDel")
         Responde(True)
         Linha(f, "DGMedidaDisciplinar", "MD1", "Repreensão")
+        g(1, 0).Value = "Advertência oral"
         Clica(f, "BtGravar")
         Assert.Equal("Existem registos com códigos iguais.", Aviso())
         g(0, 2).Value = "MD4"
         Clica(f, "BtGravar")
         Assert.Equal({"MD1", "MD2", "MD4"}, Servico.GetPenasDisciplinares(1).Select(Function(m) m.Codigo))
+        Assert.Equal("Advertência oral", Servico.GetPenasDisciplinares(1)(0).Descricao)   ' edited before the failed save
         Assert.Equal(4, Itens(caso, "CmbMedida"))
+        Assert.Equal(2, Ctl(Of ComboBox)(caso, "CmbMedida").SelectedValue)   ' the measure chosen stays
     End Sub
 End Class

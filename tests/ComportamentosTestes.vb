@@ -101,6 +101,7 @@ Public Class ComportamentosTestes
         Clica(p, "btNovoRegistoComportamental")
         Dim f = Janela(Of JRegistoComportamentoAluno)()
         Assert.Equal("REGISTO DE COMPORTAMENTO (1101 - Tomás Rodrigues Araújo)", f.Text)
+        Assert.Equal(35, Ctl(Of Panel)(f, "Panel1").Height)   ' the button strip at the bottom
         Ctl(Of ComboBox)(f, "cmbTempoLectivo").SelectedValue = "09:10"
         Ctl(Of ComboBox)(f, "CmbGrauComportamento").SelectedValue = 3
         Ctl(Of TextBox)(f, "TxtComportamento").Text = "Atirou papéis ao colega."
@@ -227,17 +228,24 @@ Public Class ComportamentosTestes
         Assert.Equal("0", Registo(1).@mensagem)
     End Sub
 
+    ''' <summary>A mouse click on the cell, as the hosted grid raises it.</summary>
+    Private Shared Sub Clique(g As DataGridView, coluna As Integer, linha As Integer)
+        g.CurrentCell = g(coluna, linha)
+        GetType(Windows.Forms.DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            DirectCast(g, Windows.Forms.Control).Controls(0), {New Windows.Forms.DataGridViewCellEventArgs(coluna, linha)})
+    End Sub
+
     <Fact>
     Sub CaixaEEGravaSoParaDiretorDeTurma()
         Dim p = Painel()
         Dim g = Grelha(p)
-        g(4, Linha(p, 4)).Value = True
-        Celula(g, "CellClick", 4, Linha(p, 4))
+        Clique(g, 4, Linha(p, 4))
+        Assert.False(CBool(g(4, Linha(p, 4)).Value))   ' not the class director: the box does not change
         Assert.Equal("0", Registo(4).@ee)
         p = Painel(dt:=True)
         g = Grelha(p)
-        g(4, Linha(p, 4)).Value = True
-        Celula(g, "CellClick", 4, Linha(p, 4))
+        Clique(g, 4, Linha(p, 4))
+        Assert.True(CBool(g(4, Linha(p, 4)).Value))
         Assert.Equal("1", Registo(4).@ee)
         ' Now shown to guardians: no longer opens for edit.
         Celula(g, "CellDoubleClick", 0, Linha(p, 4))

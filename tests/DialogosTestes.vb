@@ -46,6 +46,8 @@ Public Class DialogosTestes
         Assert.Null(Janela(Of JInsereData)())
         Assert.Equal("07-10-2026", data.Text)
         Assert.Equal("BtGravar_Style AlertGravar", gravar.CustomTemplate)
+        Tecla(Ctl(Of TextBox)(f, "TxtObservacoesProcessoDisciplinar"))
+        Assert.Equal("BtGravar_Style AlertGravar", gravar.CustomTemplate)
         Dim s As New InovarServices.GLOBAL_.AccoesDisciplinaresService
         Dim pk = CType(Ctl(Of DataGridView)(p, "DGV").Rows(0).Tag, InovarServices.DALDTOs.DTOAcaoDisciplinar).PK_RegistoDisciplinar
         Clica(f, "btnSave")

@@ -23,6 +23,7 @@ Public Class DocentesTestes
     <Fact>
     Sub CoordenadorVeSoOsSeusDocentes()
         Dim f = Pesquisa()
+        Assert.Equal(30, Ctl(Of Panel)(f, "Panel1").Height)   ' the button strip at the bottom
         Assert.Equal({"Ana Sofia Conceição Martins", "João Gonçalves Simões", "Mário Sérgio Antunes"}, Nomes(f))
         Ctl(Of CheckBox)(f, "chkActivos").Checked = False
         Assert.Equal(3, Nomes(f).Length) ' teacher 4 is inactive and not coordinated by teacher 1

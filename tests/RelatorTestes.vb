@@ -85,6 +85,13 @@ Public Class RelatorTestes
         Assert.Equal({2, 1}, Casos(p))
         Assert.Equal("14-09-2026", Ctl(Of Label)(p, "lblFiltroInicio").Text)
 
+        ' A dialog given no dates saves no range.
+        Dim semDatas As New JSelecionarDatas, recebeu As Date?() = Nothing
+        AddHandler semDatas.EscolheuDatas, Sub(i, fim) recebeu = {i, fim}
+        semDatas.ShowDialog()
+        Clica(semDatas, "btnGravar")
+        Assert.Equal(New Date?() {Nothing, Nothing}, recebeu)
+
         Assert.Equal({3}, Casos(Painel(professor:=2)))
         Dim semPermissao = Painel(consulta:=False)
         Assert.Empty(Casos(semPermissao))

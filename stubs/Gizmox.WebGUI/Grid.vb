@@ -26,9 +26,8 @@ Namespace Gizmox.WebGUI.Forms
     Public Enum DataGridViewRowHeadersWidthSizeMode
         DisableResizing = 1
     End Enum
-    ''' <summary>FullColumnSelect selects whole rows, as in Visual WebGui.</summary>
     Public Enum DataGridViewSelectionMode
-        FullRowSelect = 1 : FullColumnSelect = 2
+        FullRowSelect = 1
     End Enum
     Public Enum DataGridViewTriState
         [True] = 1 : [False] = 2
@@ -389,7 +388,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return CType(Inner.SelectionMode, DataGridViewSelectionMode)
             End Get
             Set(value As DataGridViewSelectionMode)
-                Inner.SelectionMode = If(value = DataGridViewSelectionMode.FullColumnSelect, WF.DataGridViewSelectionMode.FullRowSelect, CType(value, WF.DataGridViewSelectionMode))
+                Inner.SelectionMode = CType(value, WF.DataGridViewSelectionMode)
             End Set
         End Property
 
