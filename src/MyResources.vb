@@ -2,6 +2,7 @@ Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Common.Resources
 Imports System.Reflection
 Imports System.IO
+Imports System.ComponentModel
 Imports InovarMais.Core.Extensions
 
 Friend Class MyResources
@@ -39,3 +40,44 @@ Friend Class MyResources
 
 
 End Class
+
+''' <summary>
+''' The Description holds the icon file name. Values count up from add = 0 to LetraNao = 10,
+''' so reordering members changes their numeric values.
+''' </summary>
+Enum MyResourcesIcons As Integer
+
+    <Description("add2.png")> _
+    add = 0
+
+    <Description("Excel-icon32.png")> _
+    excelIcon
+
+    <Description("pesquisar.png")> _
+    Pesquisar
+
+    <Description("guardarGrandeInativo.png")> _
+    GuardarGrandeInativo
+
+    <Description("guardarGrandeAnimado.gif")> _
+    GuardarGrandeAnimado
+
+    <Description("guardarPequenoAnimado.gif")> _
+    GuardarPequenoAnimado
+
+    <Description("GuardarPequenoInativo.png")> _
+    GuardarPequenoInativo
+
+    <Description("btflat_eliminar_ativo.png")> _
+    EliminarIconFlat
+
+    <Description("ok.png")> _
+    LetraOk
+
+    <Description("sim.png")> _
+    LetraSim
+
+    <Description("nao.png")> _
+    LetraNao
+
+End Enum

@@ -2,7 +2,6 @@ Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Common.Interfaces
 Imports Gizmox.WebGUI.Common.Resources
-Imports System.ComponentModel
 
 Public Class WarningOnDirty
     Implements IDisposable
@@ -302,44 +301,3 @@ Public Class WarningOnDirty
 #End Region
 
 End Class
-
-Enum MyResourcesIcons As Integer
-
-    ''' <summary>
-    ''' The Description holds the icon file name. Values count up from add = 0 to LetraNao = 10,
-    ''' so reordering members changes their numeric values.
-    ''' </summary>
-    <Description("add2.png")> _
-    add = 0
-
-    <Description("Excel-icon32.png")> _
-    excelIcon
-
-    <Description("pesquisar.png")> _
-    Pesquisar
-
-    <Description("guardarGrandeInativo.png")> _
-    GuardarGrandeInativo
-
-    <Description("guardarGrandeAnimado.gif")> _
-    GuardarGrandeAnimado
-
-    <Description("guardarPequenoAnimado.gif")> _
-    GuardarPequenoAnimado
-
-    <Description("GuardarPequenoInativo.png")> _
-    GuardarPequenoInativo
-
-    <Description("btflat_eliminar_ativo.png")> _
-    EliminarIconFlat
-
-    <Description("ok.png")> _
-    LetraOk
-
-    <Description("sim.png")> _
-    LetraSim
-
-    <Description("nao.png")> _
-    LetraNao
-
-End Enum
