@@ -232,9 +232,8 @@ Public Class AccoesDisciplinaresDoRelator
 
     End Sub
 
-    Private Function Filtros_GetDefaultDictionary(Optional allRecordsText As String = "--") As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        Return d
+    Private Function Filtros_GetDefaultDictionary() As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String)
     End Function
 
     Private Sub Filtros_SetDataSource(cmb As ComboBox, source As List(Of KeyValuePair(Of String, String)), Optional allRecordsText As String = "--")
@@ -390,7 +389,7 @@ Public Class AccoesDisciplinaresDoRelator
 
         Dim dt As DataTable = _service.RegistosToDataTable(_registosFiltrados)
         ' Only the rows currently passing the filters are exported.
-        Me.SendFile(dt.ExportToNewByteArrayExcel, "{0}.xls".FormatWith("AcoesDisciplinares"), DownloadContentType.MSExcel)
+        Me.SendFile(dt.ExportToNewByteArrayExcel, "AcoesDisciplinares.xls", DownloadContentType.MSExcel)
     End Sub
 
 #End Region

@@ -88,8 +88,8 @@ Public Class JRegistoAcaoDisciplinarComportamento
     Private Sub SetTitulo(pkAluno As Integer)
         ' Zero means no student, and the title is left unchanged.
         If pkAluno = 0 Then Return
-        Dim _s As New GLOBAL_.AlunoService
-        Dim aluno = _s.DaDadosAlunoPeloPK(pkAluno)
+        Dim service As New GLOBAL_.AlunoService
+        Dim aluno = service.DaDadosAlunoPeloPK(pkAluno)
         Me.Text &= " (" & aluno.NumeroProcesso & " - " & aluno.Nome & ")"
     End Sub
 
@@ -270,16 +270,15 @@ Public Class JRegistoAcaoDisciplinarComportamento
 
         ' The record is saved first because its returned id is what the linked behaviour reports
         ' and the files are stored against.
-        Dim idregmovimentos = _service.GravaRegistoDisciplinar(regdisciplinar)
-        _pkregistodisciplinar = idregmovimentos
-        SaveComportamentos(idregmovimentos)
+        Dim idRegisto = _service.GravaRegistoDisciplinar(regdisciplinar)
+        _pkregistodisciplinar = idRegisto
+        SaveComportamentos(idRegisto)
         'GRAVAR FICHEIROS
-        Dim ficheirosComErro As List(Of String) = SaveFiles(idregmovimentos)
+        Dim ficheirosComErro As List(Of String) = SaveFiles(idRegisto)
         ' By this point the record and its behaviour links are already stored. On a file failure
         ' the form stays open, on the stored record, and GravouDados is not raised.
         If ficheirosComErro.Any Then
-            Dim merr As String = "Não foi possível gravar os seguintes ficheiros: " & Environment.NewLine & String.Join(Environment.NewLine, ficheirosComErro)
-            MyMsg.W(merr)
+            MyMsg.W("Não foi possível gravar os seguintes ficheiros: " & Environment.NewLine & String.Join(Environment.NewLine, ficheirosComErro))
             Me.Cursor = Cursors.Default
             Return
         End If
@@ -351,7 +350,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
             lista.Add(c)
         Next row
 
-        Dim _Err As New List(Of String)
+        Dim ficheirosComErro As New List(Of String)
 
         _ficheiros = lista
 
@@ -363,10 +362,10 @@ Public Class JRegistoAcaoDisciplinarComportamento
                 file.IDFile = If(file.IDFile Is Nothing, Guid.NewGuid.ToString, file.IDFile)
                 _service.Ficheiros_Save(file, _appConfig.User_Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
             Catch ex As Exception
-                _Err.Add(file.FileNAme)
+                ficheirosComErro.Add(file.FileNAme)
             End Try
         Next
-        Return _Err
+        Return ficheirosComErro
     End Function
 
     Private Sub DeleteFile(file As DTOFicheiroAcaoDisciplinar)
@@ -411,20 +410,20 @@ Public Class JRegistoAcaoDisciplinarComportamento
 
     Private Sub OpenFileDialog1_FileOk(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog1.FileOk
         Try
-            Dim sender1 As OpenFileDialog
-            sender1 = CType(sender, OpenFileDialog)
+            Dim dialogo As OpenFileDialog
+            dialogo = CType(sender, OpenFileDialog)
             Dim strFilePath As String
             Dim i As Integer
-            If sender1.Files.Count = 0 Then
+            If dialogo.Files.Count = 0 Then
                 MyMsg.W("Tem que seleccionar pelo menos um ficheiro.")
                 Return
             End If
 
-            For i = 0 To sender1.Files.Count - 1
-                strFilePath = sender1.Files(i).FileName
+            For i = 0 To dialogo.Files.Count - 1
+                strFilePath = dialogo.Files(i).FileName
                 ' The display name comes from the posted file name with any directory part
                 ' removed. strFilePath is where the uploaded file can be read from.
-                Dim NomeF As String = IO.Path.GetFileName(CType(sender1.Files(i), Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle).PostedFileName)
+                Dim NomeF As String = IO.Path.GetFileName(CType(dialogo.Files(i), Gizmox.WebGUI.Common.Resources.HttpPostedFileHandle).PostedFileName)
                 AddFile(strFilePath, NomeF)
             Next
         Catch ex As Exception
@@ -438,13 +437,13 @@ Public Class JRegistoAcaoDisciplinarComportamento
     Private Sub DGV_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellEndEdit
         If DGV.SkipCellClick(e) Then Exit Sub
 
-        Dim registo = Me.DGV.CurrentTag(Of DTOFicheiroAcaoDisciplinar)(e.RowIndex)
+        Dim ficheiro = Me.DGV.CurrentTag(Of DTOFicheiroAcaoDisciplinar)(e.RowIndex)
 
         Dim desc = DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
-        registo.Description = Utils.CString(desc)
+        ficheiro.Description = Utils.CString(desc)
 
         ' Writes the edited description back into the row's tag, which SaveFiles reads.
-        DGV.Rows(e.RowIndex).Tag = registo
+        DGV.Rows(e.RowIndex).Tag = ficheiro
     End Sub
 
     Private Sub DGV_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellDoubleClick
@@ -477,9 +476,9 @@ Public Class JRegistoAcaoDisciplinarComportamento
         ' The chosen teacher comes back through the RelatorPesquisado callback, not as a return
         ' value of ShowDialog.
         Dim actionSelectDocente As Action(Of DALDTOs.DTOProfessores) = AddressOf RelatorPesquisado
-        Dim sef As New JPesquisaDocentes
-        sef.ShowDialog()
-        sef.PopulateForm(_appConfig, actionSelectDocente)
+        Dim frm As New JPesquisaDocentes
+        frm.ShowDialog()
+        frm.PopulateForm(_appConfig, actionSelectDocente)
 
     End Sub
 
@@ -567,7 +566,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
         End If
     End Sub
 
-    Private Sub JRegistoProcessoDisciplinar_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub JRegistoAcaoDisciplinarComportamento_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose()
         ' Removing the handlers releases this form's references to its subscribers.
         DisposeHandlers()
@@ -582,7 +581,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
         Next
     End Sub
 
-    Private Sub JRegistoProcessoDisciplinar_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub JRegistoAcaoDisciplinarComportamento_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' The save button is the control that shows the unsaved-changes warning.
         dirtyWarning.SetWarningControl(btnSave)
         dirtyWarning.SetControlsToHandlerWhenDirty(Me)
