@@ -89,61 +89,54 @@ Public Class ComportamentosAlunoMatricula
 
         ' Loads every record for the enrolment; the discipline is not used as a filter here.
         Dim lst = _service.GetComportamentosAluno(_appItem, _pkMatricula, Nothing, Nothing, False, Nothing)
-        For Each blw In lst
+        For Each registo In lst
             ' The professor cell spans two lines, and AutoResizeRows below makes rows tall enough
             ' to show them.
-            Dim proff As String = blw.ProfessorNomeReduzido & vbNewLine & "(" & blw.Nome_Disciplina & ")"
+            Dim professor As String = registo.ProfessorNomeReduzido & vbNewLine & "(" & registo.Nome_Disciplina & ")"
             Dim rowId = DGRegistoComportamento.Rows.Add
-            DGRegistoComportamento.AddValue(rowId, dgtComportamento.Index, blw.Comportamento)
-            DGRegistoComportamento.AddValue(rowId, dgtGrauComportamento.Index, blw.Grau)
-            DGRegistoComportamento.AddValue(rowId, dgtDataComportamento.Index, blw.Data.To_ddmmyyyy_ZeroPadded)
-            DGRegistoComportamento.AddValue(rowId, dgtProfessor.Index, proff)
-            DGRegistoComportamento.AddValue(rowId, dgtchkEE.Index, blw.DisponivelEE)
+            DGRegistoComportamento.AddValue(rowId, dgtComportamento.Index, registo.Comportamento)
+            DGRegistoComportamento.AddValue(rowId, dgtGrauComportamento.Index, registo.Grau)
+            DGRegistoComportamento.AddValue(rowId, dgtDataComportamento.Index, registo.Data.To_ddmmyyyy_ZeroPadded)
+            DGRegistoComportamento.AddValue(rowId, dgtProfessor.Index, professor)
+            DGRegistoComportamento.AddValue(rowId, dgtchkEE.Index, registo.DisponivelEE)
             DGRegistoComportamento.AddValue(rowId, dgtEmail.Index, "@")
 
-            Dim comportAddDGRegistoComportamento = DGRegistoComportamento.Rows(rowId)
-            comportAddDGRegistoComportamento.Tag = blw
+            Dim row = DGRegistoComportamento.Rows(rowId)
+            row.Tag = registo
 
             ' Rows without a grade keep the default styling and get no email colour.
-            If comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Value Is DBNull.Value Then
+            If row.Cells(dgtGrauComportamento.Index).Value Is DBNull.Value Then
                 'Sem comportamento
             Else
                 ' Zero means the record was never sent to guardians (green); any other value means
                 ' it was already sent (red). The click handler uses the same test to ask before
                 ' resending.
-                If blw.Fk_RegistoDT = 0 Then
-                    comportAddDGRegistoComportamento.Cells(dgtEmail.Name).Style.ForeColor = Color.Green
+                If registo.Fk_RegistoDT = 0 Then
+                    row.Cells(dgtEmail.Name).Style.ForeColor = Color.Green
                 Else
-                    comportAddDGRegistoComportamento.Cells(dgtEmail.Name).Style.ForeColor = Color.Red
+                    row.Cells(dgtEmail.Name).Style.ForeColor = Color.Red
                 End If
 
                 ' Grades 1 to 6 map to darker blues as the grade rises; any other grade only
                 ' clears the row background.
-                Select Case blw.Grau
+                Select Case registo.Grau
                     Case 1
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.LightSteelBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.LightSteelBlue
                     Case 2
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.CornflowerBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.CornflowerBlue
                     Case 3
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.SteelBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.SteelBlue
                     Case 4
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.RoyalBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.RoyalBlue
                     Case 5
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.MediumBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.MediumBlue
                     Case 6
-                        comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.MidnightBlue
-                        Exit Select
+                        row.Cells(dgtGrauComportamento.Index).Style.ForeColor = Color.MidnightBlue
                     Case Else
-                        comportAddDGRegistoComportamento.DefaultCellStyle.BackColor = Color.Transparent
-                        Exit Select
+                        row.DefaultCellStyle.BackColor = Color.Transparent
                 End Select
 
-                comportAddDGRegistoComportamento.Cells(dgtGrauComportamento.Name).Style.Font = New Font("Tahoma", 10, FontStyle.Bold)
+                row.Cells(dgtGrauComportamento.Name).Style.Font = New Font("Tahoma", 10, FontStyle.Bold)
             End If
         Next
 
@@ -151,7 +144,7 @@ Public Class ComportamentosAlunoMatricula
         DGRegistoComportamento.AutoResizeRows()
     End Sub
 
-    Private Sub btNovoComportamento_Click(sender As Object, e As EventArgs) Handles btNovoRegistoComportamental.Click
+    Private Sub btNovoRegistoComportamental_Click(sender As Object, e As EventArgs) Handles btNovoRegistoComportamental.Click
         Dim frmRegisto As New JRegistoComportamentoAluno
 
         ' Saving in the dialog reloads this grid.
@@ -209,22 +202,22 @@ Public Class ComportamentosAlunoMatricula
 
     Private Sub EnviaEmailParaEE(comportamento As DALDTOs.DTOComportamentoAluno)
         With _appConfig
-            Dim error__ As String = _service.EnviaEmailParaEE(comportamento, _pkProfessor, .ConfigEmail.Escola_Email, .ConfigEmail.EmailSMTP,
+            Dim erro As String = _service.EnviaEmailParaEE(comportamento, _pkProfessor, .ConfigEmail.Escola_Email, .ConfigEmail.EmailSMTP,
                                                               .ConfigEmail.EmailLoginSMTP, .ConfigEmail.EmailPasswSMTP, .ConfigEmail.EmailPortaSMTP,
                                                               .ConfigEmail.EmailEnableSSL, .User_IdUtilizador, .User_TipoUtilizador, .User_Nome,
                                                               General.GetCallerIP(Me))
             ' An empty string means the email was sent.
-            If error__ <> "" Then
+            If erro <> "" Then
                 MyMsg.W(String.Join(vbNewLine, "Não foi possível enviar o email.",
                                     "Por favor tente novamente mais tarde.",
-                                    error__))
+                                    erro))
             Else
                 MyMsg.W("Email enviado com sucesso!")
             End If
         End With
     End Sub
 
-    Private Sub DGComportamentos_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGRegistoComportamento.CellDoubleClick
+    Private Sub DGRegistoComportamento_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGRegistoComportamento.CellDoubleClick
         If DGRegistoComportamento.SkipCellClick(e) Then Return
 
         Dim cComportamento = DGRegistoComportamento.CurrentTag(Of DALDTOs.DTOComportamentoAluno)(e.RowIndex)
@@ -243,7 +236,7 @@ Public Class ComportamentosAlunoMatricula
         btApagarRegistoComportamental.Enabled = True
     End Sub
 
-    Private Sub btApagarComportamento_Click(sender As Object, e As EventArgs) Handles btApagarRegistoComportamental.Click
+    Private Sub btApagarRegistoComportamental_Click(sender As Object, e As EventArgs) Handles btApagarRegistoComportamental.Click
         If DGRegistoComportamento.CurrentRow Is Nothing Then Exit Sub
         Dim comp = DGRegistoComportamento.CurrentTag(Of DALDTOs.DTOComportamentoAluno)(-1)
 
@@ -272,7 +265,7 @@ Public Class ComportamentosAlunoMatricula
 
     Private Sub ApagaComportamento()
         ' Reads the selected row again when the user confirms, so the selection must not change
-        ' between the prompt in btApagarComportamento_Click and the answer.
+        ' between the prompt in btApagarRegistoComportamental_Click and the answer.
         Dim cComportamento = DGRegistoComportamento.CurrentTag(Of DALDTOs.DTOComportamentoAluno)(-1)
 
         ' The record is deleted first; the board notice below is built from this in-memory copy,
@@ -297,7 +290,7 @@ Public Class ComportamentosAlunoMatricula
             .EmailSMTP = _appConfig.ConfigEmail.EmailSMTP,
             .EmailLoginSMTP = _appConfig.ConfigEmail.EmailLoginSMTP,
             .EmailPasswSMTP = _appConfig.ConfigEmail.EmailPasswSMTP,
-            .EmailPortaSMTP = Utils.CInteger(_appConfig.ConfigEmail.EmailPortaSMTP),
+            .EmailPortaSMTP = _appConfig.ConfigEmail.EmailPortaSMTP,
             .Grau = comp.Grau,
             .HoraInicio = comp.HoraInicio,
             .HoraFim = comp.HoraTermo,
@@ -350,7 +343,7 @@ Public Class ComportamentosAlunoMatricula
         btApagarRegistoComportamental.Visible = _confp.PApagar
         btNovoRegistoComportamental.Visible = _confp.PCriar
         ' Double-click editing needs both create and edit permission.
-        If Not _confp.PCriar OrElse Not _confp.PEditar Then RemoveHandler DGRegistoComportamento.CellDoubleClick, AddressOf DGComportamentos_CellDoubleClick
+        If Not _confp.PCriar OrElse Not _confp.PEditar Then RemoveHandler DGRegistoComportamento.CellDoubleClick, AddressOf DGRegistoComportamento_CellDoubleClick
 
     End Sub
 #End Region

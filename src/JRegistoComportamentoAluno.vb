@@ -89,13 +89,13 @@ Public Class JRegistoComportamentoAluno
         Me.Dispose()
     End Sub
 
-    Private Sub J_RegistoComportamentoAluno_FormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
+    Private Sub JRegistoComportamentoAluno_FormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
         ' Receives True only if the last save succeeded; closing any other way passes False.
         If (OnSaveOrCloseAction IsNot Nothing) Then
             OnSaveOrCloseAction.Invoke(_saved)
         End If
     End Sub
-    Private Sub JComportamentoBasico_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub JRegistoComportamentoAluno_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         _dirtyWarning.SetWarningControl(Me.btnSave)
         _dirtyWarning.SetControlsToHandlerWhenDirty(Me)

@@ -92,18 +92,18 @@ Public Class RegistoComportamentoAluno
     Private _IDGrauNaoExistente As Integer = -2
     Private _grauGravadoNaoExistente As Boolean = False
 
-    Private Sub VerificaSeDirectorTurma()
+    Private Sub VerificaSePodeEditar()
         ' The date and hour also stay locked when they were fixed by the caller. Grade and text
         ' depend only on the professor check or the full-control setting.
-        Dim isDirectorTurma As Boolean = _comportamento.Fk_Professor = _pkProfessor
+        Dim podeEditar As Boolean = _comportamento.Fk_Professor = _pkProfessor
         If _appConfig.ConfigExtra.ComportAlunoAddEdit_ControloTotal Then
-            isDirectorTurma = True
+            podeEditar = True
         End If
 
-        Me.txtDataComp.Enabled = isDirectorTurma AndAlso _isDataETemposEnabled
-        Me.cmbTempoLectivo.Enabled = isDirectorTurma AndAlso _isDataETemposEnabled
-        Me.CmbGrauComportamento.Enabled = isDirectorTurma
-        Me.TxtComportamento.Enabled = isDirectorTurma
+        Me.txtDataComp.Enabled = podeEditar AndAlso _isDataETemposEnabled
+        Me.cmbTempoLectivo.Enabled = podeEditar AndAlso _isDataETemposEnabled
+        Me.CmbGrauComportamento.Enabled = podeEditar
+        Me.TxtComportamento.Enabled = podeEditar
     End Sub
 
     Public Shadows Sub PopulateForm(ByVal appItem As AppItem, ByVal pkTurma As Integer, ByVal pkProfessor As Integer, ByVal pkAluno As Integer, ByVal pkMatricula As Integer, ByVal pkDisciplina As Integer, ByVal appConfig As MyApplicationHelper)
@@ -155,7 +155,7 @@ Public Class RegistoComportamentoAluno
 
         ' Runs before SetReadOnly, which disables the combos afterwards; in the reverse order
         ' these Enabled assignments would re-enable them.
-        VerificaSeDirectorTurma()
+        VerificaSePodeEditar()
 
         If Not _novoComportamento Then
             SetEdicao()
@@ -169,8 +169,7 @@ Public Class RegistoComportamentoAluno
             MyMsg.W("Este registo está associado a uma ação disciplinar e não pode ser editado.")
             SetReadOnly(Me)
         ElseIf comportamento.ConhecimentoDirecao Then
-            Dim msg = "Este registo já foi encaminhado para a direção." & Environment.NewLine & "Se sofrer alguma alteração será novamente reencaminhado."
-            MyMsg.W(msg)
+            MyMsg.W("Este registo já foi encaminhado para a direção." & Environment.NewLine & "Se sofrer alguma alteração será novamente reencaminhado.")
         End If
 
     End Sub
@@ -184,8 +183,8 @@ Public Class RegistoComportamentoAluno
         ' otherwise the fixed date.
         txtDataComp.Text = If(_isDataETemposEnabled, Now.To_ddmmyyyy_ZeroPadded, _data.To_ddmmyyyy_ZeroPadded)
 
-        ' A default Color is Color.Empty, which clears the swatch.
-        pictGrau.BackColor = New System.Drawing.Color
+        ' Color.Empty clears the swatch.
+        pictGrau.BackColor = System.Drawing.Color.Empty
         TxtComportamento.Text = ""
 
     End Sub
@@ -284,8 +283,8 @@ Public Class RegistoComportamentoAluno
         End If
 
         Dim deveEnviarEmailAoActualizarComportamento As Boolean
-        Dim _currentGrau = CType(CmbGrauComportamento.SelectedItem, Grau)
-        erros("Grau inválido.") = _currentGrau Is Nothing OrElse _currentGrau.IsEmpty
+        Dim grauAtual = CType(CmbGrauComportamento.SelectedItem, Grau)
+        erros("Grau inválido.") = grauAtual Is Nothing OrElse grauAtual.IsEmpty
         erros("Não indicou o comportamento.") = Trim(TxtComportamento.Text) = ""
         If Utils.BadDataOn(erros) Then Return False
         _comportamento.Data = CData(txtDataComp.Text)
@@ -299,9 +298,9 @@ Public Class RegistoComportamentoAluno
 
         _comportamento.AnoLetivo = _appConfig.AnoLectivo.Inteiro
 
-        _comportamento.Grau = _currentGrau.Grau
-        _comportamento.Grau_Descricao = _currentGrau.Descricao
-        _comportamento.Grau_Positivo = _currentGrau.Positivo
+        _comportamento.Grau = grauAtual.Grau
+        _comportamento.Grau_Descricao = grauAtual.Descricao
+        _comportamento.Grau_Positivo = grauAtual.Positivo
 
         ' ConhecimentoDirecao was just copied from the checkbox, so both branches follow the tick.
         ' SetEdicao locks the tick once a record has been sent, so such a record is e-mailed again
@@ -326,7 +325,7 @@ Public Class RegistoComportamentoAluno
                 .EmailSMTP = _appConfig.ConfigEmail.EmailSMTP,
                 .EmailLoginSMTP = _appConfig.ConfigEmail.EmailLoginSMTP,
                 .EmailPasswSMTP = _appConfig.ConfigEmail.EmailPasswSMTP,
-                .EmailPortaSMTP = CInteger(_appConfig.ConfigEmail.EmailPortaSMTP),
+                .EmailPortaSMTP = _appConfig.ConfigEmail.EmailPortaSMTP,
                 .Grau = _comportamento.Grau,
                 .HoraInicio = _comportamento.HoraInicio,
                 .HoraFim = _comportamento.HoraTermo,
@@ -376,19 +375,19 @@ Public Class RegistoComportamentoAluno
     ''' the date picker from opening.
     ''' </summary>
     Private Sub SetReadOnly(ByVal control As Control)
-        Dim subCtrol As Control
+        Dim subControl As Control
 
-        For Each subCtrol In control.Controls
-            If TypeOf subCtrol Is Button Then
-                subCtrol.Visible = False
-            ElseIf TypeOf subCtrol Is TextBox Then
-                DirectCast(subCtrol, TextBox).ReadOnly = True
-            ElseIf TypeOf subCtrol Is MaskedTextBox Then
-                DirectCast(subCtrol, MaskedTextBox).ReadOnly = True
-            ElseIf TypeOf subCtrol Is ComboBox Then
-                subCtrol.Enabled = False
-            ElseIf subCtrol.HasChildren Then
-                SetReadOnly(subCtrol)
+        For Each subControl In control.Controls
+            If TypeOf subControl Is Button Then
+                subControl.Visible = False
+            ElseIf TypeOf subControl Is TextBox Then
+                DirectCast(subControl, TextBox).ReadOnly = True
+            ElseIf TypeOf subControl Is MaskedTextBox Then
+                DirectCast(subControl, MaskedTextBox).ReadOnly = True
+            ElseIf TypeOf subControl Is ComboBox Then
+                subControl.Enabled = False
+            ElseIf subControl.HasChildren Then
+                SetReadOnly(subControl)
             End If
         Next
 
@@ -419,7 +418,7 @@ Public Class RegistoComportamentoAluno
         CmbGrauComportamento.DataSource = _graus
         ' Value 0 selects the empty entry, so nothing is pre-chosen for a new record.
         CmbGrauComportamento.SelectedValue = 0
-        pictGrau.BackColor = New System.Drawing.Color
+        pictGrau.BackColor = System.Drawing.Color.Empty
 
         CmbGrauComportamento.DropDownWidth = 430
     End Sub
@@ -428,11 +427,11 @@ Public Class RegistoComportamentoAluno
     ''' Empty and separator entries are not real grades. Picking the separator reverts to the last
     ''' real selection, which is the empty item while _selectedGrau is still 0.
     ''' </summary>
-    Private Sub cmbGrau_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbGrauComportamento.SelectedValueChanged
+    Private Sub CmbGrauComportamento_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbGrauComportamento.SelectedValueChanged
 
         If CmbGrauComportamento.SkipSelectedValueChanged(Of Integer)(False) Then Exit Sub
 
-        pictGrau.BackColor = New System.Drawing.Color
+        pictGrau.BackColor = System.Drawing.Color.Empty
 
         Dim grauSel As Grau = CType(CmbGrauComportamento.SelectedItem, Grau)
 
@@ -459,7 +458,7 @@ Public Class RegistoComportamentoAluno
             pictGrau.Visible = True
             ' A colour swatch is shown only for grades without a description. Grades 1 to 6 get
             ' increasingly dark blues, and any other number is transparent.
-            Select Case CInteger(grauSel.Grau)
+            Select Case grauSel.Grau
                 Case 1 : pictGrau.BackColor = System.Drawing.Color.LightSteelBlue
                 Case 2 : pictGrau.BackColor = System.Drawing.Color.CornflowerBlue
                 Case 3 : pictGrau.BackColor = System.Drawing.Color.SteelBlue
