@@ -11,12 +11,12 @@ Public Class AccoesDisciplinaresDoAluno
     Private _pkMatriculaAtual, _pkTurma As Integer
     Private _appItem As InovarMais.Core.Shared.AppItem
 
-    Private Confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
+    Private _confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
 
     '' ''************************************************************' ''
     ''▷▷▷▷▷▷▷ PRIVILÉGIOS ACESSO INFORMAÇÃO ◁◁◁◁◁◁◁ ''
     Public Sub SetConf(ByVal confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso)
-        Me.Confp = confp
+        _confp = confp
     End Sub
     '' ''************************************************************' ''
 
@@ -126,10 +126,10 @@ Public Class AccoesDisciplinaresDoAluno
     Private Sub DefineAcesso()
         ' Without SetConf, the buttons keep the visibility set in the designer. Pode still gates
         ' each action separately.
-        If Confp Is Nothing Then Exit Sub
+        If _confp Is Nothing Then Exit Sub
 
-        btnDel.Visible = Confp.PApagar
-        btnNew.Visible = Confp.PCriar
+        btnDel.Visible = _confp.PApagar
+        btnNew.Visible = _confp.PCriar
     End Sub
     '' ''************************************************************' ''
 End Class

@@ -85,7 +85,7 @@ Public Class AccoesDisciplinaresDoAlunoTurma
     Private Sub SetPermissions(podeConsultarRegistoCompleto As Boolean, podeCriarEditar As Boolean)
         ' AndAlso binds tighter than OrElse, so ApenasConsulta hides both buttons even with
         ' ControloTotal or podeCriarEditar set.
-        Dim podeCriarRegistos = If((Not podeCriarEditar) AndAlso (Not _appConfig.ConfigExtra.AcoesDiscAlunoTurma_ControloTotal) OrElse _appConfig.ConfigExtra.AcoesDiscAlunoTurma_ApenasConsulta, False, True)
+        Dim podeCriarRegistos = Not ((Not podeCriarEditar) AndAlso (Not _appConfig.ConfigExtra.AcoesDiscAlunoTurma_ControloTotal) OrElse _appConfig.ConfigExtra.AcoesDiscAlunoTurma_ApenasConsulta)
 
         btnNew.Visible = podeCriarRegistos
         btnDel.Visible = podeCriarRegistos

@@ -88,8 +88,8 @@ Public Class JMedidaDisciplinarBasico
 
     Private Sub BtGravar_Click(sender As System.Object, e As System.EventArgs) Handles BtGravar.Click
         Dim DTOitem As DTOPenaDisciplinar
-        Dim newList As New List(Of DTOPenaDisciplinar)
-        Dim oldList As New List(Of DTOPenaDisciplinar)
+        Dim lstMedidas As New List(Of DTOPenaDisciplinar)
+        Dim lstMedidasAlt As New List(Of DTOPenaDisciplinar)
         Dim codigo As String
         Dim descricao As String
 
@@ -112,32 +112,32 @@ Public Class JMedidaDisciplinarBasico
                 DTOitem.Codigo = codigo
                 DTOitem.Descricao = descricao
 
-                oldList.Add(DTOitem)
+                lstMedidasAlt.Add(DTOitem)
 
             End If
 
             ' Every row, changed or not, goes here so the duplicate checks compare against the
             ' whole list, using the updated values.
-            newList.Add(DTOitem)
+            lstMedidas.Add(DTOitem)
 
         Next
 
         ' Validacoes extra
 
         Dim validationReturn As New List(Of String)
-        For Each OrignalData As DTOPenaDisciplinar In oldList
-            If OrignalData.Codigo = "" Then
+        For Each medida As DTOPenaDisciplinar In lstMedidasAlt
+            If medida.Codigo = "" Then
                 validationReturn.Add("Existem registos sem código preenchido.")
             End If
-            If OrignalData.Descricao = "" Then
+            If medida.Descricao = "" Then
                 validationReturn.Add("Existem registos sem descrição preenchida.")
             End If
-            ' The row being checked is itself in newList, so a count above 1 means another row has
+            ' The row being checked is itself in lstMedidas, so a count above 1 means another row has
             ' the same value. The match is exact and case-sensitive.
-            If newList.Where(Function(x) x.Codigo = OrignalData.Codigo).Count > 1 Then
+            If lstMedidas.Where(Function(x) x.Codigo = medida.Codigo).Count > 1 Then
                 validationReturn.Add("Existem registos com códigos iguais.")
             End If
-            If newList.Where(Function(x) x.Descricao = OrignalData.Descricao).Count > 1 Then
+            If lstMedidas.Where(Function(x) x.Descricao = medida.Descricao).Count > 1 Then
                 validationReturn.Add("Existem registos com descrições iguais.")
             End If
             ' Stops at the first changed row that has any problem, so the message lists only that
@@ -151,17 +151,17 @@ Public Class JMedidaDisciplinarBasico
 
         If validationReturn.Any Then
 
-            _porGravar.UnionWith(oldList)
+            _porGravar.UnionWith(lstMedidasAlt)
             MyMsg.W(String.Join(Environment.NewLine, validationReturn))
             Exit Sub
 
         Else
 
-            If oldList.Any Then
+            If lstMedidasAlt.Any Then
 
                 Cursor = Cursors.WaitCursor
 
-                sReg.GravaPenaDisciplinar(oldList, _idEscola)
+                sReg.GravaPenaDisciplinar(lstMedidasAlt, _idEscola)
 
                 ' Raised only when something was saved. The form closes either way.
                 RaiseEvent GravouDados()

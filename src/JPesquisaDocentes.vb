@@ -8,8 +8,7 @@ Public Class JPesquisaDocentes
 
     Public Sub PopulateForm(ByVal appConfig As MyApplicationHelper, onConfirm As Action(Of DTOProfessores))
         OnConfirmAction = onConfirm
-        Dim campo As String = "Pesquisa de docentes"
-        Me.Text = campo
+        Me.Text = "Pesquisa de docentes"
         ' The search control confirms through the same method as the OK button, so both paths get
         ' the same checks.
         pesquisaDocente.PopulateForm(appConfig, AddressOf ConfirmAdicionar)

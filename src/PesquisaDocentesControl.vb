@@ -86,9 +86,9 @@ Public Class PesquisaDocentesControl
     Private Sub Filter()
 
         ' Trimmed, so whitespace-only input shows every teacher.
-        Dim disciplinaProcura = txtPesquisa.Text.Trim()
+        Dim textoProcura = txtPesquisa.Text.Trim()
 
-        If String.IsNullOrEmpty(disciplinaProcura) Then
+        If String.IsNullOrEmpty(textoProcura) Then
 
             ' se vazio devo mostrar todas 
             FillDataGrid(_allDocentes)
@@ -100,10 +100,10 @@ Public Class PesquisaDocentesControl
             Dim filtered = _
                 (From d In _allDocentes
                  Where (
-                            ContainsTexto(d.Nome, disciplinaProcura) OrElse
-                            ContainsTexto(d.NomeReduzido, disciplinaProcura) OrElse
-                            (d.NumeroContribuinte IsNot Nothing AndAlso d.NumeroContribuinte.LikeAny(disciplinaProcura)) OrElse
-                            (d.Telefone IsNot Nothing AndAlso d.Telefone.LikeAny(disciplinaProcura))
+                            ContainsTexto(d.Nome, textoProcura) OrElse
+                            ContainsTexto(d.NomeReduzido, textoProcura) OrElse
+                            (d.NumeroContribuinte IsNot Nothing AndAlso d.NumeroContribuinte.LikeAny(textoProcura)) OrElse
+                            (d.Telefone IsNot Nothing AndAlso d.Telefone.LikeAny(textoProcura))
                     )
                  Select d).ToList
 
@@ -152,19 +152,17 @@ Public Class PesquisaDocentesControl
         If dgPesquisa.SelectedRows.Count = 0 Then Return Nothing
 
         Dim row = dgPesquisa.SelectedRows.Item(0)
-        Dim disciplina = DirectCast(row.Tag, DTOProfessores)
-
-        Return disciplina
+        Return DirectCast(row.Tag, DTOProfessores)
 
     End Function
 
-    Private Sub txtProcurar_EnterKeyDown(objSender As System.Object, objArgs As KeyEventArgs) Handles txtPesquisa.EnterKeyDown
+    Private Sub txtPesquisa_EnterKeyDown(objSender As System.Object, objArgs As KeyEventArgs) Handles txtPesquisa.EnterKeyDown
 
         Filter()
 
     End Sub
 
-    Private Sub btnPesquisar_Click(sender As System.Object, e As EventArgs) Handles btnPesquisa.Click
+    Private Sub btnPesquisa_Click(sender As System.Object, e As EventArgs) Handles btnPesquisa.Click
 
         Filter()
 
