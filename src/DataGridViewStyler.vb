@@ -19,7 +19,7 @@ Public Class DataGridViewStyler
             Exit Sub
         End If
 
-        Dim blackStyle As DataGridViewCellStyle
+        Dim linhasAlternadas As DataGridViewCellStyle
         Dim cabecalho As DataGridViewCellStyle
         ' Cell and header values are formatted with Portuguese conventions, so with the default
         ' format 1234.5 shows as "1234,5".
@@ -27,9 +27,9 @@ Public Class DataGridViewStyler
 
         ' New style objects are built on every call, so no two grids get the same style instance
         ' from this method.
-        blackStyle = New DataGridViewCellStyle
-        blackStyle.BackColor = Color.FromArgb(240, 240, 240)
-        blackStyle.FormatProvider = culture
+        linhasAlternadas = New DataGridViewCellStyle
+        linhasAlternadas.BackColor = Color.FromArgb(240, 240, 240)
+        linhasAlternadas.FormatProvider = culture
 
         cabecalho = New DataGridViewCellStyle
         cabecalho.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -57,7 +57,7 @@ Public Class DataGridViewStyler
         c.AllowUserToDeleteRows = False
         c.AllowUserToResizeColumns = False
         c.AllowUserToResizeRows = False
-        c.AlternatingRowsDefaultCellStyle = blackStyle
+        c.AlternatingRowsDefaultCellStyle = linhasAlternadas
 
         c.BackgroundColor = Color.White
         c.BorderColor = Color.GhostWhite
@@ -189,9 +189,6 @@ Public Class DataGridViewStyler
     End Sub
     
     Public Shared Sub TextoCorVerdeEbold(ByVal dg As DataGridView, ByVal col As DataGridViewTextBoxColumn)
-        Dim cabecalho As DataGridViewCellStyle
-        cabecalho = New DataGridViewCellStyle
-
         dg.LastRow.Cells(col.Name).Style.ForeColor = Color.Green
         ' The font is fixed at Tahoma 8.25pt bold, the same face and size as the default rows.
         dg.LastRow.Cells(col.Name).Style.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -200,10 +197,6 @@ Public Class DataGridViewStyler
     End Sub
 
     Public Shared Sub TextoBold(ByVal dg As DataGridView, ByVal col As DataGridViewTextBoxColumn)
-
-        Dim cabecalho As DataGridViewCellStyle
-        cabecalho = New DataGridViewCellStyle
-
 
         dg.LastRow.Cells(col.Name).Style.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
     End Sub

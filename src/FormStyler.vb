@@ -27,7 +27,7 @@ Public Class FormStyler
     ''' Borderless pop-up with no window frame or title bar. The 3px blue border is its only edge,
     ''' and it opens centred on screen.
     ''' </summary>
-    Private Sub PopUp(ByVal c As formbase)
+    Private Sub PopUp(ByVal c As FormBase)
 
         c.BackColor = System.Drawing.Color.LightSteelBlue
         c.BorderColor = New Gizmox.WebGUI.Forms.BorderColor(System.Drawing.Color.Blue)

@@ -45,7 +45,7 @@ Public Class LabelStyler
         c.Font = New Drawing.Font("Trebuchet MS", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
         ' RGB 240, 240, 240 is #F0F0F0, one step darker than the #F1F1F1 used by
         ' TemporarioDGHeader.
-        c.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        c.BackColor = System.Drawing.Color.FromArgb(240, 240, 240)
         c.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
     End Sub
 
@@ -53,7 +53,7 @@ Public Class LabelStyler
         c.TextAlign = Drawing.ContentAlignment.MiddleLeft
         c.ForeColor = System.Drawing.Color.Blue
         c.Font = New Drawing.Font("Trebuchet MS", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
-        c.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+        c.BackColor = System.Drawing.Color.FromArgb(240, 240, 240)
         c.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
     End Sub
 
@@ -246,7 +246,7 @@ Public Class LabelStyler
         c.Font = New Drawing.Font("Arial", 8.25!, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Point, CType(0, Byte))
         ' 40, 81, 122 is #28517A (0x28, 0x51, 0x7A), the same blue as LabelData and the text box
         ' styles.
-        c.ForeColor = System.Drawing.Color.FromArgb(CType(CType(40, Byte), Integer), CType(CType(81, Byte), Integer), CType(CType(122, Byte), Integer))
+        c.ForeColor = System.Drawing.Color.FromArgb(40, 81, 122)
         c.BackColor = System.Drawing.Color.White
         c.BorderStyle = Gizmox.WebGUI.Forms.BorderStyle.FixedSingle
         c.BorderWidth = 1

@@ -10,8 +10,7 @@ Friend Class MyMsg
 #Region "Private Constants"
 
     ''' <summary>
-    ''' Default title for every dialog here. The generic MyMsg classes repeat the "AVISO" literal,
-    ''' so changing this constant does not change their title.
+    ''' Default title for every dialog here.
     ''' </summary>
     Friend Const SUBJECT As String = "AVISO"
     ''' <summary>
@@ -328,7 +327,7 @@ Friend Class MyMsg(Of Ty)
 #Region "public static PrintYN function"
 
     Public Overloads Shared Sub PrintYN(body As String, yes As Action(Of Ty), yes_param As Ty)
-        PrintYN(body, "AVISO", yes, yes_param)
+        PrintYN(body, MyMsg.SUBJECT, yes, yes_param)
     End Sub
 
     Public Overloads Shared Sub PrintYN(body As String, subject As String, yes As Action(Of Ty), yes_param As Ty)
@@ -385,7 +384,7 @@ Friend Class MyMsg(Of Ty, Tn)
 #Region "public static PrintYN function"
 
     Public Overloads Shared Sub PrintYN(body As String, yes As Action(Of Ty), yes_param As Ty, no As Action(Of Tn), no_param As Tn)
-        PrintYN(body, "AVISO", yes, yes_param, no, no_param)
+        PrintYN(body, MyMsg.SUBJECT, yes, yes_param, no, no_param)
     End Sub
 
     Public Overloads Shared Sub PrintYN(body As String, subject As String, yes As Action(Of Ty), yes_param As Ty, no As Action(Of Tn), no_param As Tn)
@@ -429,12 +428,12 @@ Friend Class MyMsg(Of Ty, Tn)
 #Region "private static YN function"
 
     Friend Overloads Shared Sub YN(body As String, yes As Action(Of Ty), yes_param As Ty)
-        YN(body, "AVISO", False, yes, yes_param, Nothing, Nothing, MyMsg.W_WIDTH, MyMsg.W_HEIGHT)
+        YN(body, MyMsg.SUBJECT, False, yes, yes_param, Nothing, Nothing, MyMsg.W_WIDTH, MyMsg.W_HEIGHT)
     End Sub
 
 
     Friend Overloads Shared Sub YN(body As String, yes As Action(Of Ty), yes_param As Ty, no As Action(Of Tn), no_param As Tn)
-        YN(body, "AVISO", False, yes, yes_param, no, no_param, MyMsg.W_WIDTH, MyMsg.W_HEIGHT)
+        YN(body, MyMsg.SUBJECT, False, yes, yes_param, no, no_param, MyMsg.W_WIDTH, MyMsg.W_HEIGHT)
     End Sub
 
 

@@ -67,7 +67,7 @@ Friend Class MyPopUp
     Public Sub SetCloseAction(ByVal whenClose As System.Action, Optional ByVal closeAfterInvokeClose As Boolean = False)
         pWhenClose = whenClose
         ' Passing Nothing leaves pCanCloseMe False, so every close request is cancelled.
-        pCanCloseMe = If(whenClose Is Nothing, False, True)
+        pCanCloseMe = whenClose IsNot Nothing
         pCloseUIAfterInvokeClose = closeAfterInvokeClose
     End Sub
 
@@ -80,7 +80,7 @@ Friend Class MyPopUp
     Public Sub SetSaveAction(ByVal whenSave As System.Action, Optional ByVal closeAfterInvokeSave As Boolean = False)
         pWhenSave = whenSave
         ' Hides the save button when there is no save action.
-        btnSave.Visible = If(whenSave Is Nothing, False, True)
+        btnSave.Visible = whenSave IsNot Nothing
         pCloseUIAfterInvokeSave = closeAfterInvokeSave
     End Sub
 
