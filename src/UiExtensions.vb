@@ -65,16 +65,16 @@ Public Module UiExtensions
     End Function
     <System.Runtime.CompilerServices.Extension()> _
     Public Sub MoveRow(ByVal DGV As DataGridView, ByVal Origem As Integer, ByVal Destino As Integer)
-        Dim Val As DataGridViewRow
+        Dim row As DataGridViewRow
 
         ' The current cell is cleared before the row is taken out, so the row being removed is not
         ' the current one.
         DGV.CurrentCell = Nothing
 
-        Val = DGV.Rows(Origem)
+        row = DGV.Rows(Origem)
         DGV.Rows.RemoveAt(Origem)
         ' Destino is an index into the collection after the removal.
-        DGV.Rows.Insert(Destino, Val)
+        DGV.Rows.Insert(Destino, row)
     End Sub
     <System.Runtime.CompilerServices.Extension()> _
     Public Sub MoveRowAndSelect(ByVal DGV As DataGridView, ByVal Origem As Integer, ByVal Destino As Integer)
@@ -204,15 +204,15 @@ Public Module UiExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Function AsByteArray(ByRef stream As Stream) As Byte()
         Using ms As New MemoryStream
-            Dim buffer As Int32 = 8192
-            ' (buffer) declares 8193 elements, and reads fill at most 8192 of them.
-            Dim content(buffer) As Byte
+            Dim bufferSize As Int32 = 8192
+            ' (bufferSize) declares 8193 elements, and reads fill at most 8192 of them.
+            Dim content(bufferSize) As Byte
             Dim read As Int32 = 0
             ' The stream is rewound first, so it must support seeking. The whole stream is read,
             ' not just from the current position.
             stream.Position = 0
             While read < stream.Length
-                Dim count As Int32 = stream.Read(content, 0, buffer)
+                Dim count As Int32 = stream.Read(content, 0, bufferSize)
                 ms.Write(content, 0, count)
                 read += count
             End While
@@ -220,31 +220,31 @@ Public Module UiExtensions
         End Using
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsIn](Of T)(ByVal val As T, ByVal ParamArray values As T()) As Boolean
+    Public Function IsIn(Of T)(ByVal val As T, ByVal ParamArray values As T()) As Boolean
         Return values.Contains(val)
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsIn](Of T)(ByVal val As List(Of T), ByVal ParamArray values As T()) As Boolean
+    Public Function IsIn(Of T)(ByVal val As List(Of T), ByVal ParamArray values As T()) As Boolean
         Return val.Intersect(values).Count > 0
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsBetween](ByVal [int] As Int32, ByVal min As Int32, ByVal max As Int32) As Boolean
-        If [int] < min OrElse [int] > max Then Return False
+    Public Function IsBetween(ByVal value As Int32, ByVal min As Int32, ByVal max As Int32) As Boolean
+        If value < min OrElse value > max Then Return False
         Return True
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsBetween](ByVal [int] As Double, ByVal min As Double, ByVal max As Double) As Boolean
-        If [int] < min OrElse [int] > max Then Return False
+    Public Function IsBetween(ByVal value As Double, ByVal min As Double, ByVal max As Double) As Boolean
+        If value < min OrElse value > max Then Return False
         Return True
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsBetween](ByVal [int] As Int64, ByVal min As Int64, ByVal max As Int64) As Boolean
-        If [int] < min OrElse [int] > max Then Return False
+    Public Function IsBetween(ByVal value As Int64, ByVal min As Int64, ByVal max As Int64) As Boolean
+        If value < min OrElse value > max Then Return False
         Return True
     End Function
     <System.Runtime.CompilerServices.Extension()> _
-    Public Function [IsBetween](ByVal [int] As DateTime, ByVal min As DateTime, ByVal max As DateTime) As Boolean
-        If [int] < min OrElse [int] > max Then Return False
+    Public Function IsBetween(ByVal value As DateTime, ByVal min As DateTime, ByVal max As DateTime) As Boolean
+        If value < min OrElse value > max Then Return False
         Return True
     End Function
     <System.Runtime.CompilerServices.Extension()> _
@@ -360,7 +360,7 @@ Public Module UiExtensions
         For Each col As DataColumn In dt.Columns
             Dim gridCol As New DataGridViewTextBoxColumn
             gridCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet
-            gridCol.DefaultHeaderCellType() = GetType(DataGridViewColumnHeaderCell)
+            gridCol.DefaultHeaderCellType = GetType(DataGridViewColumnHeaderCell)
             gridCol.Frozen = False
             gridCol.HeaderText = col.ColumnName
             gridCol.Name = "dgt" & Replace(col.ColumnName, " ", "")
@@ -614,11 +614,10 @@ Public Module UiExtensions
         Return dt
     End Function
     Public Function TryCastObjectPanelTo(Of T As Control)(ByVal item As ListViewItem) As T
-        Dim tmp As ListViewPanelItem = TryCast(item, ListViewPanelItem)
+        Dim panelItem As ListViewPanelItem = TryCast(item, ListViewPanelItem)
         ' Returns Nothing when the item is not a panel item or its panel is not of type T.
-        If tmp Is Nothing Then Return Nothing
-        Dim result As T = TryCast(tmp.Panel, T)
-        Return result
+        If panelItem Is Nothing Then Return Nothing
+        Return TryCast(panelItem.Panel, T)
     End Function
 
     <System.Runtime.CompilerServices.Extension()>

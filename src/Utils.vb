@@ -49,8 +49,7 @@ Public Class Utils
     Public Shared Function GetWhiteBMPInByteArray() As Byte()
         Dim imageConverter As New System.Drawing.ImageConverter
         Using image As System.Drawing.Image = GetWhiteBMP()
-            Dim ByteArray As Byte() = imageConverter.ConvertTo(image, GetType(Byte()))
-            Return ByteArray
+            Return imageConverter.ConvertTo(image, GetType(Byte()))
         End Using
     End Function
 
@@ -781,9 +780,7 @@ Public Class Utils
         Dim l = From x In validation
                 Where x.Item1
 
-        Dim c As Boolean = l.Count > 0
-
-        If Not c Then
+        If l.Count = 0 Then
             Return False
         End If
 
@@ -1141,7 +1138,7 @@ Public Class Utils
 
         Dim KByte As Integer = 1024
         Dim MByte As Double = KByte ^ 2
-        Dim GByte As Double = 1024 ^ 3
+        Dim GByte As Double = KByte ^ 3
 
         Try
 
@@ -1279,9 +1276,7 @@ Public Class Utils
 
         ' Keys and values are percent-escaped. Pairs follow the order GetProperties returned,
         ' which the runtime does not guarantee.
-        Dim r = String.Join("&", (From e In dicProps Select Uri.EscapeDataString(e.Key) & "=" & Uri.EscapeDataString(e.Value.ToString)).ToArray)
-
-        Return r
+        Return String.Join("&", (From e In dicProps Select Uri.EscapeDataString(e.Key) & "=" & Uri.EscapeDataString(e.Value.ToString)).ToArray)
 
     End Function
 
@@ -1293,8 +1288,8 @@ Public Class Utils
     'Usada na GridDates
     Friend Shared Function VerificaCamposInteirosDataGrid(ByVal Valor As String) As Boolean
 
-        Dim Oaux As Integer
-        Return If(Integer.TryParse(Valor, Oaux), True, False)
+        Dim inteiro As Integer
+        Return Integer.TryParse(Valor, inteiro)
 
     End Function
 
