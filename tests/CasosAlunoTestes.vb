@@ -1,4 +1,4 @@
-' Job 1: the student's cases panel (AccoesDisciplinaresDoAluno).
+' The student's cases panel (AccoesDisciplinaresDoAluno).
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 

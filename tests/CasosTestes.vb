@@ -1,4 +1,4 @@
-' Jobs 2 and 4: the enrolment's cases panel (AccoesDisciplinaresDoAlunoTurma) and the case dialog
+' The enrolment's cases panel (AccoesDisciplinaresDoAlunoTurma) and the case dialog
 ' (JRegistoAcaoDisciplinarComportamento with JInsereData, JPesquisaDocentes, JEscolheComportamentos).
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms

@@ -1,4 +1,4 @@
-' Jobs 5 and 6: the reasons (JMotivoBasico) and measures (JMedidaDisciplinarBasico) catalogues.
+' The reasons (JMotivoBasico) and measures (JMedidaDisciplinarBasico) catalogues.
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 

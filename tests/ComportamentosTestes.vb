@@ -1,4 +1,4 @@
-' Jobs 8 and 9: the enrolment's behaviour records panel (ComportamentosAlunoMatricula) and the record
+' The enrolment's behaviour records panel (ComportamentosAlunoMatricula) and the record
 ' dialog (JRegistoComportamentoAluno with RegistoComportamentoAluno), with their e-mails.
 Imports System.Drawing
 Imports AcoesDisciplinares

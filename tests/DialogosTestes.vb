@@ -1,4 +1,4 @@
-' Job 10: the shared dialogs (MyMsg: W, YN, YN with parameters, Date with JInsereData, PrintYN with
+' The shared dialogs (MyMsg: W, YN, YN with parameters, Date with JInsereData, PrintYN with
 ' MyPopUp), the unsaved-changes warning (WarningOnDirty) and the stylers.
 Imports System.Reflection
 Imports AcoesDisciplinares

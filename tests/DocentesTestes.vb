@@ -1,4 +1,4 @@
-' Job 7: the teacher search (JPesquisaDocentes with PesquisaDocentesControl).
+' The teacher search (JPesquisaDocentes with PesquisaDocentesControl).
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices.DALDTOs

@@ -1,4 +1,4 @@
-' Job 3: the relator's panel (AccoesDisciplinaresDoRelator), its date range (JSelecionarDatas) and the Excel export.
+' The relator's panel (AccoesDisciplinaresDoRelator), its date range (JSelecionarDatas) and the Excel export.
 Imports AcoesDisciplinares
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices.DALDTOs

@@ -1,4 +1,4 @@
-' Job 11: the Utils helpers that reach the services (names of months and weekdays, written-out dates,
+' The Utils helpers that reach the services (names of months and weekdays, written-out dates,
 ' date and hour checks, the BI check digit, the class lesson-time combo, user@ip, education level),
 ' and the UiExtensions helpers for grids, combos and lists.
 Imports AcoesDisciplinares
